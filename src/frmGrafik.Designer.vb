@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Friend Class frmGrafik
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Friend Class frmGrafik
 	Inherits System.Windows.Forms.Form
 #Region "Vom Windows Form-Designer generierter Code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Friend Class frmInfo
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Friend Class frmInfo
 	Inherits System.Windows.Forms.Form
 #Region "Vom Windows Form-Designer generierter Code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmStart
+	Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
 		MyBase.New()

@@ -9,7 +9,7 @@ Friend Class frmStart
     Private Sub frmStart_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         With Me
             .lblFentezo.Text = X_Start_lblFentezo
-            .lblMeldetix.Text = X_Start_lblMeldetix
+            .lblMeldetix.Text = X_Start_lblEnsys
             .lblProgramm.Text = X_Start_lblProgramm
         End With
     End Sub
