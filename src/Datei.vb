@@ -216,13 +216,8 @@ LadeFehler:
         KN = ""
         FFnr1 = FreeFile()
         FileOpen(FFnr1, CIMName, OpenMode.Output)
-        ' Keeps everything after the last backslash: "dir\plan.cim" gives "plan.cim".
-        For i = Len(CIMName) To 1 Step -1
-            If Mid(CIMName, i, 1) <> "\" Then
-                KN = Mid(CIMName, i, 1) + KN
-            Else : Exit For
-            End If
-        Next
+        ' Keeps the bare file name: "dir\plan.cim" gives "plan.cim".
+        KN = IO.Path.GetFileName(CIMName)
         PrintLine(FFnr1, "$ ScenarioWizard 1.0")
         PrintLine(FFnr1, KN)
         Print(FFnr1, Variable.DesZahl)
@@ -289,13 +284,7 @@ SpeicherFehler:
         FFnr1 = FreeFile()
         FileOpen(FFnr1, DzlName, OpenMode.Output)
 
-        For i = Len(DzlName) To 1 Step -1
-            If Mid(DzlName, i, 1) <> "\" Then
-                KN = Mid(DzlName, i, 1) & KN
-            Else
-                Exit For
-            End If
-        Next
+        KN = IO.Path.GetFileName(DzlName)
         PrintLine(FFnr1, "$ ScenarioWizard 1.0")
         PrintLine(FFnr1, KN)
         For i = 1 To Variable.DesZahl
@@ -320,6 +309,40 @@ SpeicherFehler:
 SpeicherFehler:
         FileClose(FFnr1)
         MsgBox(Variable.Speicherfehler, MsgBoxStyle.Exclamation)
+        Exit Sub
+    End Sub
+
+    ''' <summary>
+    ''' Loads a descriptor list in the layout DzlSpeichern writes. The matrix becomes all zero and
+    ''' the texts empty; a file that fails leaves the project loaded before as it was.
+    ''' </summary>
+    Sub DZLLaden(ByRef DzlName As Object)
+        On Error GoTo LadeFehler
+        Dim FFnr, Dz, ZZM, i As Integer
+        Dim DN(200), DNK(200), ZN(199, 9), ZNK(199, 9), ZC(199, 9) As String
+        Dim ZZ(199) As Integer
+        FFnr = FreeFile()
+        FileOpen(FFnr, DzlName, OpenMode.Input)
+        If LineInput(FFnr) <> "$ ScenarioWizard 1.0" Then
+            MsgBox(Variable.Signaturfehler, MsgBoxStyle.Exclamation)
+            GoTo LadeFehler
+        End If
+        ' The second line is the file name DzlSpeichern wrote, not a project name.
+        LineInput(FFnr)
+        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ)
+        If Dz = 0 Then GoTo LadeFehler
+        FileClose(FFnr)
+        For i = 1 To Dz
+            ZZM = Max(ZZM, ZZ(i))
+        Next
+        Dim M4(Dz, ZZM, Dz, ZZM) As Integer
+        Dim T(Dz, Dz) As String
+        ProjektUebernehmen("", Dz, DN, DNK, ZN, ZNK, ZC, ZZ, ZZM, M4, T)
+        Exit Sub
+LadeFehler:
+        FileClose(FFnr)
+        MsgBox(Variable.Ladefehler, MsgBoxStyle.Exclamation)
+        Variable.DZLOpen = False
         Exit Sub
     End Sub
 
@@ -440,12 +463,7 @@ SpeicherFehler:
         Next i
 
         SignatureLVA = ""
-        For i = Len(SLMName) To 1 Step -1
-            If Mid(SLMName, i, 1) <> "\" Then
-                SignatureLVA = Mid(SLMName, i, 1) + SignatureLVA
-            Else : Exit For
-            End If
-        Next
+        SignatureLVA = IO.Path.GetFileName(SLMName)
         Variable.OptAus1 = True
         Variable.OptAus2 = False
         Variable.OptAus3 = False
@@ -1218,13 +1236,7 @@ ImportFehler:
         ' An imported matrix has an empty CIMDateiName, so this file's own name is used and
         ' remembered.
         If ScwSignature = "" Then
-            For i = Len(ScwName) To 1 Step -1
-                If Mid(ScwName, i, 1) <> "\" Then
-                    ScwSignature = Mid(ScwName, i, 1) + ScwSignature
-                Else
-                    Exit For
-                End If
-            Next
+            ScwSignature = IO.Path.GetFileName(ScwName)
             Variable.CIMDateiName = ScwSignature
         End If
 
@@ -1307,6 +1319,187 @@ SpeicherFehler:
         MsgBox(Variable.Speicherfehler, MsgBoxStyle.Exclamation)
 
         Exit Sub
+    End Sub
+
+    ''' <summary>
+    ''' Loads a project file in the layout ScwSpeichern writes: the descriptor list, one colour per
+    ''' state, the matrix and all texts. No counts are stored; the structure comes from the "&amp;"
+    ''' prefixes and the "#" lines. Everything is read into local copies first, so a file that fails
+    ''' leaves the project loaded before as it was, with DZLOpen and CIMFlag False.
+    ''' </summary>
+    Sub ScwLaden(ByRef ScwName As Object)
+        On Error GoTo LadeFehler
+        Dim FFnr, Dz, ZZM, i, j, k, m As Integer
+        Dim DN(200), DNK(200), ZN(199, 9), ZNK(199, 9), ZC(199, 9) As String
+        Dim ZZ(199) As Integer
+        Dim Projekt As String
+        FFnr = FreeFile()
+        FileOpen(FFnr, ScwName, OpenMode.Input)
+        If LineInput(FFnr) <> "$ ScenarioWizard 4.0" Then
+            MsgBox(Variable.Signaturfehler, MsgBoxStyle.Exclamation)
+            GoTo LadeFehler
+        End If
+        Projekt = LineInput(FFnr)
+        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ)
+        If Dz = 0 Then GoTo LadeFehler
+        LineInput(FFnr)
+
+        'Farbcodes
+
+        For i = 1 To Dz
+            For j = 1 To ZZ(i)
+                ZC(i, j) = LineInput(FFnr)
+            Next
+            ZZM = Max(ZZM, ZZ(i))
+        Next
+        LineInput(FFnr)
+        LineInput(FFnr)
+
+        Dim M4(Dz, ZZM, Dz, ZZM) As Integer
+        For i = 1 To Dz
+            For j = 1 To ZZ(i)
+                For k = 1 To Dz
+                    For m = 1 To ZZ(k)
+                        Input(FFnr, M4(i, j, k, m))
+                    Next
+                Next
+            Next
+        Next
+        If LineInput(FFnr) <> "#" Then GoTo LadeFehler
+
+        'Szenarienbeschreibungen: Texte(0, 0), Texte(i, 0), Texte(i, k), each after its "#" label
+
+        Dim T(Dz, Dz) As String
+        TextLesen(FFnr, T(0, 0))
+        For i = 1 To Dz
+            TextLesen(FFnr, T(i, 0))
+        Next
+        For i = 1 To Dz
+            For k = 1 To Dz
+                TextLesen(FFnr, T(i, k))
+            Next
+        Next
+        FileClose(FFnr)
+        ProjektUebernehmen(Projekt, Dz, DN, DNK, ZN, ZNK, ZC, ZZ, ZZM, M4, T)
+        Exit Sub
+LadeFehler:
+        FileClose(FFnr)
+        MsgBox(Variable.Ladefehler, MsgBoxStyle.Exclamation)
+        Variable.DZLOpen = False
+        Variable.CIMFlag = False
+        Exit Sub
+    End Sub
+
+    Private Sub TextLesen(ByVal FFnr As Integer, ByRef Text As String)
+        If Left(LineInput(FFnr), 1) <> "#" Then Err.Raise(5)
+        Input(FFnr, Text)
+    End Sub
+
+    ''' <summary>
+    ''' Reads both name blocks of a descriptor list and returns the descriptor count, or 0 after
+    ''' DesFehler or ZusFehler when the blocks don't fit together.
+    ''' </summary>
+    Private Function NamenLesen(ByVal FFnr As Integer, ByVal DN() As String, ByVal DNK() As String, _
+                                ByVal ZN(,) As String, ByVal ZNK(,) As String, ByVal ZZ() As Integer) As Integer
+        Dim ZZK(199) As Integer
+        Dim Dz As Integer = BlockLesen(FFnr, " -", DN, ZN, ZZ)
+        If Dz < 0 Then Return 0
+        If Dz = 0 Or BlockLesen(FFnr, " ", DNK, ZNK, ZZK) <> Dz Then
+            MsgBox(Variable.DesFehler, MsgBoxStyle.Exclamation)
+            Return 0
+        End If
+        For i As Integer = 1 To Dz
+            If ZZ(i) = 0 Or ZZ(i) <> ZZK(i) Then
+                MsgBox(Variable.ZusFehler, MsgBoxStyle.Exclamation)
+                Return 0
+            End If
+        Next
+        Return Dz
+    End Function
+
+    ''' <summary>
+    ''' Reads one name block up to its "#" line: "&amp;" and a descriptor's name, then Praefix and
+    ''' the name of each of its states. Returns the descriptor count, -1 after DesFehler or ZusFehler.
+    ''' </summary>
+    Private Function BlockLesen(ByVal FFnr As Integer, ByVal Praefix As String, ByVal Namen() As String, _
+                                ByVal Zustaende(,) As String, ByVal Zahl() As Integer) As Integer
+        Dim Dz As Integer = 0
+        Dim Zeile As String = LineInput(FFnr)
+        While Zeile <> "#"
+            If Left(Zeile, 1) = "&" Then
+                Dz = Dz + 1
+                If Dz > 199 Then
+                    MsgBox(Variable.DesFehler, MsgBoxStyle.Exclamation)
+                    Return -1
+                End If
+                Namen(Dz) = Mid(Zeile, 2)
+            ElseIf Dz > 0 And Left(Zeile, Len(Praefix)) = Praefix Then
+                Zahl(Dz) = Zahl(Dz) + 1
+                If Zahl(Dz) > 9 Then
+                    MsgBox(Variable.ZusFehler, MsgBoxStyle.Exclamation)
+                    Return -1
+                End If
+                Zustaende(Dz, Zahl(Dz)) = Mid(Zeile, Len(Praefix) + 1)
+            Else
+                Err.Raise(5)
+            End If
+            Zeile = LineInput(FFnr)
+        End While
+        Return Dz
+    End Function
+
+    ''' <summary>
+    ''' Makes a loaded descriptor list, matrix and texts the current project. CIM and Texte are
+    ''' sized to it here, since the routines that write into them don't resize them.
+    ''' </summary>
+    Private Sub ProjektUebernehmen(ByVal Projekt As String, ByVal Dz As Integer, ByVal DN() As String, _
+                                   ByVal DNK() As String, ByVal ZN(,) As String, ByVal ZNK(,) As String, _
+                                   ByVal ZC(,) As String, ByVal ZZ() As Integer, ByVal ZZM As Integer, _
+                                   ByVal M4(,,,) As Integer, ByVal T(,) As String)
+        Dim i, j, k, m As Integer
+        Variable.DesZahl = Dz
+        Variable.ZusZahlM = ZZM
+        For i = 0 To 199
+            Variable.DesName(i) = DN(i)
+            Variable.DesNameK(i) = DNK(i)
+            Variable.ZusZahl(i) = ZZ(i)
+            For j = 0 To 9
+                Variable.ZusName(i, j) = ZN(i, j)
+                Variable.ZusNameK(i, j) = ZNK(i, j)
+                Variable.ZusColor(i, j) = IIf(ZC(i, j) = "", "FFFFFF", ZC(i, j))
+            Next
+        Next
+        Variable.CIM = M4
+        Variable.CIMFlag = False
+        Variable.CIMax = 0
+        Variable.Diag = 0
+        For i = 1 To Dz
+            For j = 1 To ZZ(i)
+                For k = 1 To Dz
+                    For m = 1 To ZZ(k)
+                        If M4(i, j, k, m) <> 0 Then
+                            Variable.CIMFlag = True
+                            If k = i Then Variable.Diag = 1
+                        End If
+                        If Abs(M4(i, j, k, m)) > 3 Then Variable.NumberFlag = True
+                        Variable.CIMax = Max(Variable.CIMax, Abs(M4(i, j, k, m)))
+                    Next
+                Next
+            Next
+        Next
+        Variable.Texte = T
+        Variable.EssayFlag = False
+        For i = 0 To Dz
+            For k = 0 To Dz
+                If T(i, k) Is Nothing Then T(i, k) = ""
+                If T(i, k) <> "" Then Variable.EssayFlag = True
+            Next
+        Next
+        frmMain.mnuKommentareZeigen.Enabled = Variable.EssayFlag
+        Variable.CIMDateiName = Projekt
+        Variable.DZLOpen = True
+        Variable.CimMod = False
+        Variable.DzlMod = False
     End Sub
 
     ''' <summary>

@@ -276,12 +276,10 @@ MyErrorHandler:
             mnuKonsStat.Enabled = False
             mnuPresentation.Enabled = False
         End If
-        Dim i As Integer
-        ' A file name without a backslash, such as an empty one, gives -1 here. Substring then
-        ' throws and the handler shows Ladefehler. Otherwise EnsFilePath becomes the folder
-        ' without its trailing backslash, so a\b\c.x gives a\b.
-        i = dlgFileOpen.FileName.LastIndexOf("\")
-        EnsFilePath = dlgFileOpen.FileName.Substring(0, i)
+        ' An empty file name makes GetDirectoryName throw and the handler shows Ladefehler.
+        ' Otherwise EnsFilePath becomes the folder without its trailing separator, so a\b\c.x
+        ' gives a\b.
+        EnsFilePath = IO.Path.GetDirectoryName(dlgFileOpen.FileName)
         Exit Sub
 MyErrorHandler:
         MsgBox(Ladefehler, MsgBoxStyle.Exclamation)
@@ -847,11 +845,8 @@ MyErrorHandler:
             mnuPresentation.Enabled = True
         End If
 
-        Dim i As Integer
-        ' Same folder extraction as for descriptor lists: a name without a backslash makes
-        ' Substring throw and shows Ladefehler.
-        i = dlgFileOpen.FileName.LastIndexOf("\")
-        EnsFilePath = dlgFileOpen.FileName.Substring(0, i)
+        ' Same folder extraction as for descriptor lists: an empty name shows Ladefehler.
+        EnsFilePath = IO.Path.GetDirectoryName(dlgFileOpen.FileName)
         Exit Sub
 MyErrorHandler:
         MsgBox(Ladefehler, MsgBoxStyle.Exclamation)
