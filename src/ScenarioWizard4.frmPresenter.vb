@@ -841,17 +841,17 @@ Public Class frmPresenter
     End Sub
 
     Private Sub lblControl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click 'Control Label
-        Dim MX, MY, NRow, C, i, j As Integer
+        Dim MX, MausY, NRow, C, i, j As Integer
         Dim p As New Point
         If cmdIndex = 6 Or cmdIndex = 2 Then
             p = Me.PointToClient(MousePosition)
             MX = p.X
             p = Me.PointToClient(MousePosition)
-            MY = p.Y
+            MausY = p.Y
             C = 0
             For i = 1 To DesZahl        'determination of clicked control label
                 With lblControl(i)
-                    If MX > .Left And MX < .Left + .Width And MY > .Top And MY < .Top + Me.Height Then C = i
+                    If MX > .Left And MX < .Left + .Width And MausY > .Top And MausY < .Top + Me.Height Then C = i
                 End With
             Next
             If C = 0 Then Exit Sub
@@ -905,10 +905,10 @@ Public Class frmPresenter
                     lblBalance.Visible = False
                     txtExplan.Visible = False
                     ' Restores the 1.2 × height spacing used in cmdDescriptors_Click.
-                    MY = lblDes(1).Top
+                    MausY = lblDes(1).Top
                     For i = 2 To DesZahl
-                        MY = MY + 1.2 * lblDes(i - 1).Height
-                        lblDes(i).Top = MY
+                        MausY = MausY + 1.2 * lblDes(i - 1).Height
+                        lblDes(i).Top = MausY
                         lblControl(i).Top = lblDes(i).Top
                     Next
                 End If
@@ -979,6 +979,38 @@ Public Class frmPresenter
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the impacts on the focused descriptor's current variant as arrows from every visible
+    ''' descriptor block to the focus block, green for positive and red for negative ones, wider
+    ''' for stronger ones, and shows that variant's impact balance in lblBalance. Without a focus
+    ''' it only clears the drawing.
+    ''' </summary>
+    Private Sub PaintArrows()
+        Dim Image As Graphics = Me.CreateGraphics
+        Dim i, v, Bilanz As Integer
+        Dim ax, ay, t As Single
+        Image.Clear(Color.LightGray)
+        If Not FocusStatus Or FocusDes = 0 Then Exit Sub
+        Image.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        For i = 1 To DesZahl
+            v = CIM(i, Scn(i), FocusDes, Scn(FocusDes))
+            Bilanz = Bilanz + v
+            If i <> FocusDes And v <> 0 And lblDes(i).Visible Then
+                Dim Pfeil As New Pen(If(v > 0, Color.Green, Color.Red), 2 * Math.Abs(v))
+                Pfeil.CustomEndCap = New Drawing2D.AdjustableArrowCap(3, 3)
+                ' Both blocks are 0.55 * dx wide and 0.55 * dy high around PXC/PYC; the arrow
+                ' runs between their edges, so the labels don't hide its head.
+                ax = PXC(FocusDes) - PXC(i)
+                ay = PYC(FocusDes) - PYC(i)
+                t = 1
+                If ax <> 0 Then t = Math.Min(t, 0.275 * dx / Math.Abs(ax))
+                If ay <> 0 Then t = Math.Min(t, 0.275 * dy / Math.Abs(ay))
+                Image.DrawLine(Pfeil, PXC(i) + t * ax, PYC(i) + t * ay, PXC(FocusDes) - t * ax, PYC(FocusDes) - t * ay)
+            End If
+        Next
+        lblBalance.Text = Str(Bilanz)
     End Sub
 
     Private Sub lblCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) 'Control Check
