@@ -86,6 +86,9 @@ Public Class frmPresenter
             .Top = 25
             .Visible = False
             .AutoSize = True
+            ' GDI+ measuring sizes the label to a full line of its font; Mono's default measuring
+            ' makes it shorter than one line, and then draws no text.
+            .UseCompatibleTextRendering = True
         End With
         webAbout = New WebBrowser()
         With webAbout
@@ -161,6 +164,7 @@ Public Class frmPresenter
             .BorderStyle = BorderStyle.FixedSingle
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = True
+            .UseCompatibleTextRendering = True
             .Text = X_PresConsCheck1
             .Font = New System.Drawing.Font("Arial", SGrad, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
             ' Placed after Text and Font are set, so the auto-sized height is already final.
@@ -209,6 +213,7 @@ Public Class frmPresenter
             .BorderStyle = BorderStyle.FixedSingle
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = True
+            .UseCompatibleTextRendering = True
             .Text = "+"
             .Font = New System.Drawing.Font("Arial", SGrad, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
             .Left = Me.Width - 2 * .Width - 40
@@ -240,6 +245,7 @@ Public Class frmPresenter
             .BorderStyle = BorderStyle.FixedSingle
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = True
+            .UseCompatibleTextRendering = True
             .Font = New System.Drawing.Font("Arial", SGrad, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
             .BackColor = Color.DarkBlue
             .ForeColor = Color.White
@@ -264,6 +270,7 @@ Public Class frmPresenter
                 .Parent = Me
                 .BorderStyle = BorderStyle.FixedSingle
                 .AutoSize = False
+                .UseCompatibleTextRendering = True
                 .Font = New System.Drawing.Font("Arial", SGrad, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
                 AddHandler .Click, AddressOf lblDes_Click
                 .Visible = False
@@ -290,6 +297,7 @@ Public Class frmPresenter
                 .BackColor = Color.DarkCyan
                 .ForeColor = Color.White
                 .AutoSize = True
+                .UseCompatibleTextRendering = True
                 .TextAlign = ContentAlignment.MiddleCenter
                 .Font = New System.Drawing.Font("Arial", SGrad, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
                 AddHandler .Click, AddressOf lblControl_Click

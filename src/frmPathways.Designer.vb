@@ -29,7 +29,7 @@ Partial Class frmPathways
         Me.txtTexte.Name = "txtTexte"
         Me.txtTexte.ReadOnly = True
         Me.txtTexte.ScrollBars = System.Windows.Forms.ScrollBars.Both
-        Me.txtTexte.Size = New System.Drawing.Size(359, 305)
+        Me.txtTexte.Size = New System.Drawing.Size(559, 305)
         Me.txtTexte.TabIndex = 0
         Me.txtTexte.WordWrap = False
         '
@@ -37,7 +37,7 @@ Partial Class frmPathways
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(387, 329)
+        Me.ClientSize = New System.Drawing.Size(587, 329)
         Me.Controls.Add(Me.txtTexte)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

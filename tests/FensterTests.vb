@@ -65,6 +65,8 @@ Public Class FensterTests
                    Zeigen(Presenter.lblControl(2))
                    Assert.Equal("X", Presenter.lblControl(2).Text)
                    Assert.Equal("-1", Presenter.lblBalance.Text)
+                   Assert.True(Presenter.lblBalance.Height > Presenter.lblBalance.Font.Height)
+                   Assert.True(Presenter.lblCheck.Height > Presenter.lblCheck.Font.Height)
                    ' The "?" of Wachstum opens the comment on Wachstum -> Energie.
                    Zeigen(Presenter.lblControl(1))
                    Dim Kommentar = MyProject.Forms.frmPresCom

@@ -43,6 +43,7 @@ Friend Module Ui
 
     ''' <summary>Starts the main window as the program does, in English (the .ini names 2).</summary>
     Private Sub Starten()
+        System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(False)
         IO.File.WriteAllText("ScenarioWizard.ini", "2" & vbCrLf)
         Dim Schliesser As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler Schliesser.Tick, Sub()
