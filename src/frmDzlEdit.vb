@@ -347,6 +347,8 @@ Friend Class frmDzlEdit
             If DesZahl < 199 Then
 
                 grdDzl.CurrentCell = grdDzl.Item(0, DesZahl)
+                ' Mono keeps applying the row's ReadOnly to its cells, so the row is cleared too.
+                grdDzl.Rows(DesZahl).ReadOnly = False
                 grdDzl.CurrentCell.ReadOnly() = False
                 grdDzl.CurrentCell.Style.BackColor() = Color.LightGray
                 If OptDesTyp1 Then

@@ -19,14 +19,17 @@ Friend Class frmZusbest
             ZWahl(IntG) = 0
         Next
         IntI = 0
-        For IntG = 1 To DesZahl
-            For IntF = 1 To ZusZahl(IntG)
-                grdZus.Item(1, IntI + IntF).Value = " "
+        ' Under Mono the grid of this MDI child is already emptied when FormClosed runs.
+        If grdZus.RowCount > 0 Then
+            For IntG = 1 To DesZahl
+                For IntF = 1 To ZusZahl(IntG)
+                    grdZus.Item(1, IntI + IntF).Value = " "
+                Next
+                ' Each group is one heading row followed by one row per state, so the row offset grows
+                ' by ZusZahl + 1.
+                IntI = IntI + ZusZahl(IntG) + 1
             Next
-            ' Each group is one heading row followed by one row per state, so the row offset grows
-            ' by ZusZahl + 1.
-            IntI = IntI + ZusZahl(IntG) + 1
-        Next
+        End If
         If ForceFlag = False And frmSAusgabe.Visible = True Then
             '==========================================================================
             '== Liste aller Szenen (SznList) wieder vollständig herstellen 
@@ -59,6 +62,8 @@ Friend Class frmZusbest
 
         Dim B, I As Integer
         ' The grid width is both columns plus 25, capped at 80% of the main window.
+        ' Mono sizes the AllCells columns only later unless asked now.
+        grdZus.AutoResizeColumns()
         B = grdZus.Columns(0).Width + grdZus.Columns(1).Width + 25
         If B + 100 < 0.8 * frmMain.Width Then
             grdZus.Width = B
@@ -157,6 +162,8 @@ Friend Class frmZusbest
                 Next
             End If
             .CurrentCell = grdZus.Item(1, RowInd)
+            ' Mono refits the AllCells columns to changed marks only when asked.
+            .AutoResizeColumns()
             ' Load leaves ForceFlag True. While it stays True, clicks only mark the grid and do
             ' not filter the scenario list.
             If frmSAusgabe.Visible = True And ForceFlag = False Then
