@@ -414,7 +414,7 @@ Partial Module Auswertung
                     End If
                     s = s & "<br>"
                 End If 'Sinnvoll Ende
-            Else
+            ElseIf ZWahl(zaehler) = 0 Or Not ForceFlag Then
                 jung = jung + 1
                 s = s & "<br><b>Descriptor '" &
                 DesName(Gewinner(jung)) & "'</b><br>"

@@ -321,7 +321,7 @@ Partial Module Auswertung
                     End If
                     Rep += "<br>"
                 End If 'Ende für verschiedene Alternativen
-            Else 'für weak-Alternative
+            ElseIf ZWahl(j) = 0 Or ForceFlag = False Then 'für weak-Alternative
                 ' s steps through ImpArr in fill order, so names and rival options below come from
                 ' ImpArr(s) and Quant(s) rather than from j.
                 s = s + 1

@@ -171,7 +171,7 @@ Partial Module Auswertung
                     out = out & "<br><b>Cross-Impacts:</b>"
                     out = out & "<table cellpadding=10><tr><td><center><p style='page-break-inside:avoid'><table><colgroup><col>"
 
-                    For zs = 1 To ZusZahl(CimRowCounter)
+                    For zs = 1 To ZusZahl(CimCol)
                         out = out & "<col width=25>"
                     Next
                     out = out & "<col width=300></colgroup>"

@@ -183,7 +183,7 @@ Partial Module Auswertung
 
                                 Text = Text + Variable.EnsName(EnsPos) + ":</b><br>"
                                 Text = Text + "<table cellpadding=10><tr><td><center><p style='page-break-inside:avoid'><table><colgroup><col>"
-                                For ZusPos = 1 To Variable.ZusZahl(DesPos)
+                                For ZusPos = 1 To Variable.ZusZahl(Z2)
                                     Text = Text + "<col width=25>"
                                 Next
                                 Text = Text + "<col width=300></colgroup>"

@@ -11,7 +11,7 @@ Partial Module Auswertung
     Public Sub SelectionManager()
 
         Dim SznList1() As String, KO1() As Integer, NIK1() As Integer
-        Dim W1() As Integer, SznTitel1() As String
+        Dim W1() As Integer, SznTitel1() As String, gList1() As Single
         Dim ind() As Integer
 
         'Ausgangssituation
@@ -40,7 +40,7 @@ Partial Module Auswertung
         End If
 
 
-        Dim Done As Boolean, h As Integer
+        Dim Done As Boolean, h As Integer, g As Single
         Dim Temp As String
 
         If optSelManDiv Then
@@ -59,6 +59,9 @@ Partial Module Auswertung
                         h = W(i)
                         W(i) = W(i + 1)
                         W(i + 1) = h
+                        g = gList(i)
+                        gList(i) = gList(i + 1)
+                        gList(i + 1) = g
                         h = KO(i)
                         KO(i) = KO(i + 1)
                         KO(i + 1) = h
@@ -80,6 +83,7 @@ Partial Module Auswertung
             ReDim dia(var.SznZahl, var.SznZahl)
             ReDim SznList1(var.SznZahl)
             ReDim W1(var.SznZahl)
+            ReDim gList1(var.SznZahl)
             ReDim KO1(var.SznZahl)
             ReDim NIK1(var.SznZahl)
             ReDim SznTitel1(var.SznZahl)
@@ -153,6 +157,7 @@ Partial Module Auswertung
                 KO1(i) = KO(ind(i))
                 NIK1(i) = NIK(ind(i))
                 W1(i) = W(ind(i))
+                gList1(i) = gList(ind(i))
                 SznTitel1(i) = SznTitel(ind(i))
             Next i
 
@@ -161,6 +166,7 @@ Partial Module Auswertung
                 KO(i) = KO1(i)
                 NIK(i) = NIK1(i)
                 W(i) = W1(i)
+                gList(i) = gList1(i)
                 SznTitel(i) = SznTitel1(i)
             Next i
 
@@ -188,6 +194,9 @@ Partial Module Auswertung
                         h = W(i)
                         W(i) = W(i + 1)
                         W(i + 1) = h
+                        g = gList(i)
+                        gList(i) = gList(i + 1)
+                        gList(i + 1) = g
                         h = KO(i)
                         KO(i) = KO(i + 1)
                         KO(i + 1) = h
@@ -209,6 +218,7 @@ Partial Module Auswertung
             ReDim dia(var.SznZahl, var.SznZahl)
             ReDim SznList1(var.SznZahl)
             ReDim W1(var.SznZahl)
+            ReDim gList1(var.SznZahl)
             ReDim KO1(var.SznZahl)
             ReDim NIK1(var.SznZahl)
             ReDim SznTitel1(var.SznZahl)
@@ -266,6 +276,7 @@ Partial Module Auswertung
                 KO1(i) = KO(ind(i))
                 NIK1(i) = NIK(ind(i))
                 W1(i) = W(ind(i))
+                gList1(i) = gList(ind(i))
                 SznTitel1(i) = SznTitel(ind(i))
             Next i
 
@@ -274,6 +285,7 @@ Partial Module Auswertung
                 KO(i) = KO1(i)
                 NIK(i) = NIK1(i)
                 W(i) = W1(i)
+                gList(i) = gList1(i)
                 SznTitel(i) = SznTitel1(i)
             Next i
 

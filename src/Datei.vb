@@ -618,10 +618,10 @@ SLMLoadError:
         ' descriptor, and one spacer column between descriptors but none after the last.
         For i = 1 To Variable.DesZahl
             For j = 1 To Variable.ZusZahl(i)
-                PrintLine(FFName, "<col width=" & Str(2 * longestLength) & "span=1>")
+                PrintLine(FFName, "<col width=" & Str(2 * longestLength) & " span=1>")
             Next
             If i < Variable.DesZahl Then
-                PrintLine(FFName, "<col width=" & Str(longestLength) & "span=1>")
+                PrintLine(FFName, "<col width=" & Str(longestLength) & " span=1>")
             End If
         Next
 
@@ -910,10 +910,10 @@ SpeicherFehler:
         PrintLine(FFname, "<col>")
         For i = 1 To Variable.DesZahl
             For j = 1 To Variable.ZusZahl(i)
-                PrintLine(FFname, "<col width=" & Str(2 * longestLength) & "span=1>")
+                PrintLine(FFname, "<col width=" & Str(2 * longestLength) & " span=1>")
             Next
             If i < Variable.DesZahl Then
-                PrintLine(FFname, "<col width=" & Str(longestLength) & "span=1>")
+                PrintLine(FFname, "<col width=" & Str(longestLength) & " span=1>")
             End If
         Next
 

@@ -1199,7 +1199,7 @@ Module Variable
             .mnuKorrelationen.Text = "Correlaciones"
             .mnuSystemGrid.Text = "Sumas activas-passivas"
             .mnuOptionen.Text = "Opciones"
-            .mnuOptAus.Text = "Opciones de anáslisis"
+            .mnuOptAus.Text = "Opciones de análisis"
             .mnuSchrift.Text = "Opciones de entrega"
             .mnuDesTyp.Text = "Tipo de descriptor"
             .mnuConSelMan.Text = "Asistente de selección"

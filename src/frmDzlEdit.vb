@@ -443,6 +443,8 @@ Friend Class frmDzlEdit
                         End If
                         If dd < ZusZahl(des) And ze < ZusZahl(dez) Then
                             ZusNameK(dez, ze) = ZusNameK(dez, ze + 1)
+                            ZusColor(dez, ze) = ZusColor(dez, ze + 1)
+                            grdDzl.Item(ze, dez).Style.BackColor() = grdDzl.Item(ze + 1, dez).Style.BackColor()
                         Else
                             ZusNameK(dez, ze) = ""
                         End If
