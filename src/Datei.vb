@@ -318,7 +318,7 @@ SpeicherFehler:
     ''' </summary>
     Sub DZLLaden(ByRef DzlName As Object)
         On Error GoTo LadeFehler
-        Dim FFnr, Dz, ZZM, i As Integer
+        Dim FFnr, Dz, ZZM As Integer
         Dim DN(200), DNK(200), ZN(199, 9), ZNK(199, 9), ZC(199, 9) As String
         Dim ZZ(199) As Integer
         FFnr = FreeFile()
@@ -329,12 +329,9 @@ SpeicherFehler:
         End If
         ' The second line is the file name DzlSpeichern wrote, not a project name.
         LineInput(FFnr)
-        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ)
+        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ, ZZM)
         If Dz = 0 Then GoTo LadeFehler
         FileClose(FFnr)
-        For i = 1 To Dz
-            ZZM = Max(ZZM, ZZ(i))
-        Next
         Dim M4(Dz, ZZM, Dz, ZZM) As Integer
         Dim T(Dz, Dz) As String
         ProjektUebernehmen("", Dz, DN, DNK, ZN, ZNK, ZC, ZZ, ZZM, M4, T)
@@ -1340,7 +1337,7 @@ SpeicherFehler:
             GoTo LadeFehler
         End If
         Projekt = LineInput(FFnr)
-        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ)
+        Dz = NamenLesen(FFnr, DN, DNK, ZN, ZNK, ZZ, ZZM)
         If Dz = 0 Then GoTo LadeFehler
         LineInput(FFnr)
 
@@ -1350,7 +1347,6 @@ SpeicherFehler:
             For j = 1 To ZZ(i)
                 ZC(i, j) = LineInput(FFnr)
             Next
-            ZZM = Max(ZZM, ZZ(i))
         Next
         LineInput(FFnr)
         LineInput(FFnr)
@@ -1397,10 +1393,11 @@ LadeFehler:
 
     ''' <summary>
     ''' Reads both name blocks of a descriptor list and returns the descriptor count, or 0 after
-    ''' DesFehler or ZusFehler when the blocks don't fit together.
+    ''' DesFehler or ZusFehler when the blocks don't fit together. ZZM gets the largest state count.
     ''' </summary>
     Private Function NamenLesen(ByVal FFnr As Integer, ByVal DN() As String, ByVal DNK() As String, _
-                                ByVal ZN(,) As String, ByVal ZNK(,) As String, ByVal ZZ() As Integer) As Integer
+                                ByVal ZN(,) As String, ByVal ZNK(,) As String, ByVal ZZ() As Integer, _
+                                ByRef ZZM As Integer) As Integer
         Dim ZZK(199) As Integer
         Dim Dz As Integer = BlockLesen(FFnr, " -", DN, ZN, ZZ)
         If Dz < 0 Then Return 0
@@ -1413,6 +1410,7 @@ LadeFehler:
                 MsgBox(Variable.ZusFehler, MsgBoxStyle.Exclamation)
                 Return 0
             End If
+            ZZM = Max(ZZM, ZZ(i))
         Next
         Return Dz
     End Function
