@@ -732,12 +732,6 @@ Friend Class frmDzlEdit
                     Next g
                 Next r
 
-                For r = 0 To DesZahl
-                    temp = Texte(xz, r)
-                    Texte(xz, r) = Texte(xz + 1, r)
-                    Texte(xz + 1, r) = temp
-                Next r
-
                 For r = 1 To DesZahl
                     For g = 1 To ZusZahlM
                         For b = 1 To ZusZahlM
@@ -750,13 +744,20 @@ Friend Class frmDzlEdit
                     Next g
                 Next r
 
-                For r = 1 To DesZahl
-                    temp = Texte(r, xz)
-                    Texte(r, xz) = Texte(r, xz + 1)
-                    Texte(r, xz + 1) = temp
-                Next r
-
             End If
+
+            ' The comments follow the descriptor whether or not there is a matrix.
+            For r = 0 To DesZahl
+                temp = Texte(xz, r)
+                Texte(xz, r) = Texte(xz + 1, r)
+                Texte(xz + 1, r) = temp
+            Next r
+
+            For r = 1 To DesZahl
+                temp = Texte(r, xz)
+                Texte(r, xz) = Texte(r, xz + 1)
+                Texte(r, xz + 1) = temp
+            Next r
 
             ' Grid columns 0 to 9 are swapped with their read-only state, and then the colours are
             ' rebuilt from ZusColor.
@@ -863,12 +864,6 @@ Friend Class frmDzlEdit
                     Next g
                 Next r
 
-                For r = 0 To DesZahl
-                    temp = Texte(xz, r)
-                    Texte(xz, r) = Texte(xz - 1, r)
-                    Texte(xz - 1, r) = temp
-                Next r
-
                 For r = 1 To DesZahl
                     For g = 1 To ZusZahlM
                         For b = 1 To ZusZahlM
@@ -881,14 +876,20 @@ Friend Class frmDzlEdit
                     Next g
                 Next r
 
-                For r = 1 To DesZahl
-                    temp = Texte(r, xz)
-                    Texte(r, xz) = Texte(r, xz - 1)
-                    Texte(r, xz - 1) = temp
-                Next r
-
-
             End If
+
+            ' The comments follow the descriptor whether or not there is a matrix.
+            For r = 0 To DesZahl
+                temp = Texte(xz, r)
+                Texte(xz, r) = Texte(xz - 1, r)
+                Texte(xz - 1, r) = temp
+            Next r
+
+            For r = 1 To DesZahl
+                temp = Texte(r, xz)
+                Texte(r, xz) = Texte(r, xz - 1)
+                Texte(r, xz - 1) = temp
+            Next r
 
             For ac = 0 To 9
                 ash = grdDzl.Item(ac, xz).Value()
