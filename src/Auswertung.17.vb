@@ -22,8 +22,6 @@ Partial Module Auswertung
 
         Z1 = frmGrafik.CreateGraphics
         Dim AFont As System.Drawing.Font = frmGrafik.Font
-        frmGrafik.Height = 0.8 * frmMain.Height
-        frmGrafik.Width = 0.9 * frmMain.Width
         frmGrafik.Text = frmMain.mnuSystemGrid.Text & " " & CIMDateiName
         Z1.Clear(System.Drawing.Color.White)
         Dim Black1 As System.Drawing.Brush = System.Drawing.Brushes.Black

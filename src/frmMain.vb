@@ -908,6 +908,10 @@ MyErrorHandler:
 
     Private Sub mnuSystemGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSystemGrid.Click
         GraphType = 2
+        ' Sized here once: SystemGrid runs on every repaint, and under Mono each size it set there
+        ' painted the window again, without end.
+        frmGrafik.Height = 0.8 * Me.Height
+        frmGrafik.Width = 0.9 * Me.Width
         frmGrafik.Show()
     End Sub
 
