@@ -28,17 +28,6 @@ Public Class BearbeitenTests
         Raster.EndEdit()
     End Sub
 
-    Private Shared Sub Klicken(ByVal Ziel As Control, ByVal Methode As String, ByVal e As EventArgs)
-        Ziel.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ziel, {e})
-    End Sub
-
-    ''' <summary>Closes the matrix editor; asked whether to leave without saving, answers Yes.</summary>
-    Private Shared Sub EditorSchliessen(ByVal Edit As Form)
-        If Edit Is Nothing OrElse Edit.IsDisposed Then Return
-        Edit.Close()
-        If Not Edit.IsDisposed Then MyProject.Forms.frmJaNein.cmdJa.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub StrukturBearbeitenNimmtMatrixUndKommentareMit()
         Ui.Run(Sub()
@@ -140,11 +129,11 @@ Public Class BearbeitenTests
                        Haupt.mnuCiBearbeiten.PerformClick()
                        Edit = MyProject.Forms.frmEdit
                        Tippen(Edit.grdEdit, 5, 3, "2")
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        Assert.True(Edit.IsDisposed)
                        Assert.Equal(-1, CIM(1, 1, 2, 1))
                    Finally
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        CimMod = False
                    End Try
                End Sub)
@@ -161,17 +150,17 @@ Public Class BearbeitenTests
                    Try
                        ' Row 11 is locker (Politik), column 12 mittel (Technik).
                        Edit.grdEdit.CurrentCell = Edit.grdEdit(12, 11)
-                       Klicken(Edit.grdEdit, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                       Ui.Klicken(Edit.grdEdit, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
                        Dim Fenster = MyProject.Forms.frmTexte
                        Assert.Equal("Politik->Technik", Fenster.Text)
                        Fenster.txtTexte.Text = "Lockere Politik bremst die Technik"
                        Fenster.Close()
                        Assert.Equal({"Lockere Politik bremst die Technik", ""}, {Texte(3, 4), Texte(4, 3)})
-                       Klicken(Edit.grdEdit, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                       Ui.Klicken(Edit.grdEdit, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
                        Assert.Equal(Texte(3, 4), MyProject.Forms.frmTexte.txtTexte.Text)
                        MyProject.Forms.frmTexte.Close()
                    Finally
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        CimMod = False
                    End Try
                End Sub)
@@ -220,7 +209,7 @@ Public Class BearbeitenTests
                        Edit = MyProject.Forms.frmEdit
                        Assert.Equal({"1,7", "2,7", "3,7"}, Edit.grdEdit.SelectedCells.Cast(Of DataGridViewCell) _
                                     .Select(Function(z) z.ColumnIndex & "," & z.RowIndex).OrderBy(Function(s) s))
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        ' Its sum 1 over three variants: all times 3, then the segment's mean taken off.
                        Haupt.mnuStandardExec.PerformClick()
                        Assert.True(MyProject.Forms.frmJaNein.Visible)
@@ -230,7 +219,7 @@ Public Class BearbeitenTests
                        Assert.Equal({-4, 2, 2}, {CIM(2, 1, 1, 1), CIM(2, 1, 1, 2), CIM(2, 1, 1, 3)})
                        Jede(Sub(i, j, k, m) If Not (i = 2 And j = 1 And k = 1) Then Assert.Equal(3 * A(i, j, k, m), CIM(i, j, k, m)))
                    Finally
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        CimMod = False
                    End Try
                End Sub)
@@ -294,7 +283,7 @@ Public Class BearbeitenTests
                        Wahl = MyProject.Forms.frmZusbest
                        ' Row 2 is moderates Wachstum.
                        Wahl.grdZus.CurrentCell = Wahl.grdZus(1, 2)
-                       Klicken(Wahl.grdZus, "OnCellClick", New DataGridViewCellEventArgs(1, 2))
+                       Ui.Klicken(Wahl.grdZus, "OnCellClick", New DataGridViewCellEventArgs(1, 2))
                        Assert.Equal(2, ZWahl(1))
                        Haupt.mnuCiStatAtt.Enabled = True
                        Haupt.mnuCiStatAtt.PerformClick()
@@ -311,18 +300,6 @@ Public Class BearbeitenTests
                End Sub)
     End Sub
 
-    Private Shared Sub EnsembleLaden()
-        Dim Laden = MyProject.Forms.frmEnsLad
-        Laden.Show()
-        Laden.dirList.Path = IO.Path.GetDirectoryName(Ui.Daten("projekt_a.scw"))
-        For Each Datei As String In {"projekt_a.scw", "projekt_c.scw"}
-            Laden.filList.FileName = Datei
-            Laden.cmdZu.PerformClick()
-        Next
-        Laden.cmdOK.PerformClick()
-        Assert.Equal(2, EnsZahl)
-    End Sub
-
     <Fact>
     Public Sub EnsembleSummeUndDissens()
         Ui.Run(Sub()
@@ -331,16 +308,16 @@ Public Class BearbeitenTests
                    Dim A = CType(CIM.Clone(), Integer(,,,)), TA = Texte(1, 2)
                    Dim Haupt = MyProject.Forms.frmMain
                    Try
-                       EnsembleLaden()
+                       Ui.EnsembleLaden("projekt_a.scw", "projekt_c.scw")
                        Haupt.mnuCiEnsMit.PerformClick()
                        Jede(Sub(i, j, k, m) Assert.Equal(If(i = 2 And j = 1 And k = 1, 0, 2 * A(i, j, k, m)), CIM(i, j, k, m)))
                        Dim Absatz As String = vbCrLf & vbCrLf
                        Assert.Equal("projekt_a.scw:" & Absatz & TA & Absatz & "projekt_c.scw:" & Absatz & "Gegenlaeufige Einschaetzung" & Absatz, Texte(1, 2))
                        ' -2 against 2 spreads by 2.83, 1 against -1 by 1.41.
-                       EnsembleLaden()
+                       Ui.EnsembleLaden("projekt_a.scw", "projekt_c.scw")
                        Haupt.mnuEnsDisStdDev.PerformClick()
                        Jede(Sub(i, j, k, m) Assert.Equal(If(i = 2 And j = 1 And k = 1, If(m = 1, 3, 1), 0), CIM(i, j, k, m)))
-                       EnsembleLaden()
+                       Ui.EnsembleLaden("projekt_a.scw", "projekt_c.scw")
                        Haupt.mnuEnsDisSigns.PerformClick()
                        Jede(Sub(i, j, k, m) Assert.Equal(If(i = 2 And j = 1 And k = 1, 1, 0), CIM(i, j, k, m)))
                    Finally
@@ -379,7 +356,7 @@ Public Class BearbeitenTests
                        Edit.cmdEnde.PerformClick()
                        Assert.Equal({-3, 3, 3, -3}, {CIM(1, 1, 3, 1), CIM(1, 1, 3, 2), CIM(1, 2, 3, 1), CIM(1, 2, 3, 2)})
                    Finally
-                       EditorSchliessen(Edit)
+                       Ui.EditorSchliessen(Edit)
                        CimMod = False
                        OptDesTyp1 = True
                        OptDesTyp2 = False

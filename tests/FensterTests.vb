@@ -2,19 +2,10 @@ Imports ScenarioWizard4.My
 
 Public Class FensterTests
 
-    Private Shared Sub Projekt()
-        EnsZahl = 0
-        ScwLaden(Ui.Daten("projekt_a.scw"))
-    End Sub
-
-    Private Shared Sub Klicken(ByVal Ziel As Control, ByVal Methode As String, ByVal e As EventArgs)
-        Ziel.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ziel, {e})
-    End Sub
-
     <Fact>
     Public Sub SukzessionsprotokollZeigtJedenSchritt()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuCiEinzel.Enabled = True
                    Haupt.mnuCiEinzel.PerformClick()
@@ -34,20 +25,20 @@ Public Class FensterTests
     <Fact>
     Public Sub DoppelklickListetDiePfadeDerZelle()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuCiBearbeiten.Enabled = True
                    Haupt.mnuCiBearbeiten.PerformClick()
                    Dim Edit = MyProject.Forms.frmEdit
                    ' Row 3 is Wachstum's first variant (hoch), column 5 Energie's first (steigend).
                    Edit.grdEdit.CurrentCell = Edit.grdEdit(5, 3)
-                   Klicken(Edit.grdEdit, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+                   Ui.Klicken(Edit.grdEdit, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
                    Dim Pfade As String = MyProject.Forms.frmPathways.txtTexte.Text
                    Assert.Contains("Wachstum_hoch -> Politik_streng -> Energie_steigend (-1*-3)", Pfade)
                    Assert.DoesNotContain("Technik_mittel", Pfade)
                    Assert.Equal(4, Pfade.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).Length)
                    Dim Fenster = MyProject.Forms.frmPathways
-                   Edit.Close()
+                   Ui.EditorSchliessen(Edit)
                    Assert.True(Fenster.IsDisposed)
                End Sub)
     End Sub
@@ -55,7 +46,7 @@ Public Class FensterTests
     <Fact>
     Public Sub MeinSzenarioZeigtDieBilanzDesFokus()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuPresentation.Enabled = True
                    Haupt.mnuPresentation.PerformClick()

@@ -25,8 +25,7 @@ Public Class MonoFensterTests
     <Fact>
     Public Sub FilterFensterIstBreitUndStelltDieListeWiederHer()
         Ui.Run(Sub()
-                   EnsZahl = 0
-                   ScwLaden(Ui.Daten("projekt_a.scw"))
+                   Ui.Projekt()
                    MyProject.Forms.frmSAusgabe.Close()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuCiStatAtt.Enabled = True

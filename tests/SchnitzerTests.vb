@@ -2,15 +2,10 @@ Imports ScenarioWizard4.My
 
 Public Class SchnitzerTests
 
-    Private Shared Sub Projekt()
-        EnsZahl = 0
-        ScwLaden(Ui.Daten("projekt_a.scw"))
-    End Sub
-
     <Fact>
     Public Sub AuswahlBehaeltDasGewichtJedesSzenarios()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuCiStatAtt.Enabled = True
                    Haupt.mnuCiStatAtt.PerformClick()
@@ -32,7 +27,7 @@ Public Class SchnitzerTests
     <Fact>
     Public Sub VarianteLoeschenBehaeltDieFarbenDerAnderen()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuDzlBearbeiten.Enabled = True
                    Haupt.mnuDzlBearbeiten.PerformClick()
@@ -52,7 +47,7 @@ Public Class SchnitzerTests
     <Fact>
     Public Sub EnglischerBerichtOhneLeerenDeskriptor()
         Ui.Run(Sub()
-                   Projekt()
+                   Ui.Projekt()
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuCiEinzel.Enabled = True
                    Haupt.mnuCiEinzel.PerformClick()

@@ -53,6 +53,7 @@ Friend Module Ui
                                                 f.Close()
                                             End If
                                         Next
+                                        If Speichern IsNot Nothing Then SpeichernUnter()
                                     End Sub
         Schliesser.Start()
         MyProject.Forms.frmMain.Show()
@@ -63,6 +64,23 @@ Friend Module Ui
         End While
     End Sub
 
+    ''' <summary>The path the next save dialog of frmMain is answered with; a test can't click it.</summary>
+    Public Speichern As String
+
+    Private Sub SpeichernUnter()
+        Dim Dialog As FileDialog = MyProject.Forms.frmMain.dlgFileSave
+        Dim Fenster = CType(Feld(GetType(CommonDialog), "form", Dialog), Form)
+        If Fenster Is Nothing OrElse Not Fenster.Visible Then Return
+        CType(Feld(GetType(FileDialog), "fileNameComboBox", Dialog), ComboBox).Text = Speichern
+        Speichern = Nothing
+        CType(Feld(GetType(FileDialog), "openSaveButton", Dialog), Button).PerformClick()
+    End Sub
+
+    ''' <summary>A private field of Mono's file dialog.</summary>
+    Private Function Feld(ByVal Typ As Type, ByVal Name As String, ByVal Objekt As Object) As Object
+        Return Typ.GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Objekt)
+    End Function
+
     ''' <summary>Lets queued window messages run, e.g. Shown or Paint.</summary>
     Sub Warten(ByVal Millisekunden As Integer)
         Dim Ende As Date = Now.AddMilliseconds(Millisekunden)
@@ -70,6 +88,37 @@ Friend Module Ui
             Application.DoEvents()
             Thread.Sleep(10)
         End While
+    End Sub
+
+    ''' <summary>Loads project A as the only project (no ensemble).</summary>
+    Sub Projekt()
+        EnsZahl = 0
+        ScwLaden(Daten("projekt_a.scw"))
+    End Sub
+
+    ''' <summary>Raises a control's event as a click or key would, through its protected On... method.</summary>
+    Sub Klicken(ByVal Ziel As Control, ByVal Methode As String, ByVal e As EventArgs)
+        Ziel.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ziel, {e})
+    End Sub
+
+    ''' <summary>Closes the matrix editor; asked whether to leave without saving, answers Yes.</summary>
+    Sub EditorSchliessen(ByVal Edit As Form)
+        If Edit Is Nothing OrElse Edit.IsDisposed Then Return
+        Edit.Close()
+        If Not Edit.IsDisposed Then MyProject.Forms.frmJaNein.cmdJa.PerformClick()
+    End Sub
+
+    ''' <summary>Loads these projects of tests/Daten as an ensemble, as File › Load › ensemble does.</summary>
+    Sub EnsembleLaden(ByVal ParamArray Dateien() As String)
+        Dim Laden = MyProject.Forms.frmEnsLad
+        Laden.Show()
+        Laden.dirList.Path = IO.Path.GetDirectoryName(Daten(Dateien(0)))
+        For Each Datei As String In Dateien
+            Laden.filList.FileName = Datei
+            Laden.cmdZu.PerformClick()
+        Next
+        Laden.cmdOK.PerformClick()
+        Assert.Equal(Dateien.Length, EnsZahl)
     End Sub
 
     Function Daten(ByVal Name As String) As String
