@@ -1498,6 +1498,12 @@ LadeFehler:
         Variable.DZLOpen = True
         Variable.CimMod = False
         Variable.DzlMod = False
+        ' A new project starts from its own default selection and as multi-variant, as after Reset.
+        Variable.WahlFlag = False
+        Variable.OptDesTyp1 = True
+        Variable.OptDesTyp2 = False
+        Variable.OptDesTyp3 = False
+        Variable.OptDesTyp4 = False
     End Sub
 
     ''' <summary>

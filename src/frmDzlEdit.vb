@@ -424,6 +424,8 @@ Friend Class frmDzlEdit
         Dim des, d, dez, ze, i, j, zd As Integer
         Dim dd As Integer
 
+        ' Typed names reach the name arrays, which the deletion shifts and writes back into the grid.
+        Call frmDzlEdit_Click(eventSender, eventArgs)
         dd = grdDzl.CurrentCellAddress.X
         des = grdDzl.CurrentCellAddress.Y
 

@@ -71,6 +71,9 @@ Friend Class frmJaNein
                 FileOpen(StatVar, "ScenarioWizard.ini", OpenMode.Output)
                 Print(StatVar, Sprache)
                 FileClose(StatVar)
+                ' Closed message boxes still name frmMain as owner, and when End stops the program
+                ' their finalizers would lay out frmMain after its toolbar images are gone.
+                frmMain.SuspendLayout()
                 End
             Case 2 ' neue Standardmatrix generieren
                 Standard2()

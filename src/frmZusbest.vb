@@ -162,8 +162,15 @@ Friend Class frmZusbest
                 Next
             End If
             .CurrentCell = grdZus.Item(1, RowInd)
-            ' Mono refits the AllCells columns to changed marks only when asked.
+            ' Mono refits the AllCells columns to changed marks only when asked. It also scrolls a
+            ' partly hidden mark column into view and leaves it so, the names out of sight; so the
+            ' grid takes both columns plus 25 where that fits, as in Load.
             .AutoResizeColumns()
+            IntG = .Columns(0).Width + .Columns(1).Width + 25
+            If IntG > .Width And IntG + 100 < 0.8 * frmMain.Width Then
+                .Width = IntG
+                Me.Width = IntG + 100
+            End If
             ' Load leaves ForceFlag True. While it stays True, clicks only mark the grid and do
             ' not filter the scenario list.
             If frmSAusgabe.Visible = True And ForceFlag = False Then

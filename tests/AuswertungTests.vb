@@ -119,7 +119,7 @@ Public Class AuswertungTests
                        Assert.Contains("Technologischer Fortschritt:   033.3   033.3   033.3 %", T)
 
                        ' Save: what cmdSpeichern writes to the file its dialog names.
-                       Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "auswertung_liste.slm")
+                       Dim Datei As String = IO.Path.Combine(CurDir(), "auswertung_liste.slm")
                        SLMSpeichern(Datei)
                        Assert.Equal({"$ ScenarioWizard 3.0", "Solution set", " 3 ", "", """ 1 2 1 1"",0,2,0,10,""""",
                                      """ 2 1 2 2"",0,1,0,5,""""", """ 3 2 2 3"",0,2,0,9,"""""}, IO.File.ReadAllLines(Datei))
@@ -193,7 +193,7 @@ Public Class AuswertungTests
                        Assert.Equal("|x||||x|||x||x||", Zeile(Gitter, 0))
                        Assert.Equal("4|-3|-1||-1|1||2|-2||-1|1|0", Zeile(Gitter, 3))
 
-                       Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "auswertung_bilanz.html")
+                       Dim Datei As String = IO.Path.Combine(CurDir(), "auswertung_bilanz.html")
                        ExportBilanz(Datei)
                        Dim Html As String = IO.File.ReadAllText(Datei)
                        IO.File.Delete(Datei)
@@ -248,7 +248,7 @@ Public Class AuswertungTests
                        ' Rows 3 and 8: "hohes Wachstum" and "stabile Preise" against the other descriptors' variants.
                        Assert.Equal("||||-50|50||100|-100||100|-50|-50", Zeile(Edit.grdEdit, 3))
                        Assert.Equal("50|-100|50|||||50|-50||50|-100|50", Zeile(Edit.grdEdit, 8))
-                       Edit.Close()
+                       Ui.EditorSchliessen(Edit)
                        Ausgabe.Close()
 
                        MyProject.Forms.frmMain.mnuProfilAnaP.Enabled = True
@@ -258,7 +258,7 @@ Public Class AuswertungTests
                        Assert.Equal("||||17|-17||17|-17||67|-33|-33", Zeile(Edit.grdEdit, 3))
                        Assert.Equal("-33|33|0|||||0|0||0|0|0", Zeile(Edit.grdEdit, 7))
                    Finally
-                       MyProject.Forms.frmEdit.Close()
+                       Ui.EditorSchliessen(MyProject.Forms.frmEdit)
                        Ausgabe.Close()
                    End Try
                End Sub)
@@ -276,25 +276,29 @@ Public Class AuswertungTests
                    MyProject.Forms.frmMain.mnuSystemGrid.PerformClick()
                    Dim Grafik = MyProject.Forms.frmGrafik
                    Try
-                       Ui.Warten(500)
-                       Dim Bild As New Bitmap(Grafik.ClientSize.Width, Grafik.ClientSize.Height)
-                       Using G = Graphics.FromImage(Bild)
-                           G.CopyFromScreen(Grafik.PointToScreen(Point.Empty), Point.Empty, Bild.Size)
-                       End Using
                        ' Per descriptor, the mean absolute impact per variant pair, summed over its row (active)
                        ' and column (passive) sectors; the axes reach 1.05 times the largest, 5.
                        Dim Aktiv As Double() = {37 / 9, 8 / 3, 3, 25 / 9}
                        Dim Passiv As Double() = {25 / 9, 5, 8 / 3, 19 / 9}
                        Dim H As Integer = Grafik.Height
-                       Using Z = Grafik.CreateGraphics()
-                           For i As Integer = 0 To 3
-                               Dim Name As String = DesNameK(i + 1)
-                               Dim Mass = Z.MeasureString(Name, Grafik.Font)
-                               Dim X As Single = CInt(0.1 * H + 0.85 * H * Passiv(i) / 5.25) - Mass.Width / 2
-                               Dim Y As Single = CInt(0.85 * H - 0.8 * H * Aktiv(i) / 5.25) - Mass.Height / 2
-                               Assert.True((From dx In {-1, 0, 1} From dy In {-1, 0, 1} Where Deckt(Bild, Name, Grafik.Font, X + dx, Y + dy)).Any(), Name)
-                           Next
-                       End Using
+                       Dim Fehlt As String = Nothing
+                       Grafik.BringToFront()
+                       ' Reads the screen again until the window is on top and painted (or a minute is over).
+                       Ui.WartenBis(Function()
+                                        Using Bild As New Bitmap(Grafik.ClientSize.Width, Grafik.ClientSize.Height), G = Graphics.FromImage(Bild), Z = Grafik.CreateGraphics()
+                                            G.CopyFromScreen(Grafik.PointToScreen(Point.Empty), Point.Empty, Bild.Size)
+                                            Fehlt = Nothing
+                                            For i As Integer = 3 To 0 Step -1
+                                                Dim Name As String = DesNameK(i + 1)
+                                                Dim Mass = Z.MeasureString(Name, Grafik.Font)
+                                                Dim X As Single = CInt(0.1 * H + 0.85 * H * Passiv(i) / 5.25) - Mass.Width / 2
+                                                Dim Y As Single = CInt(0.85 * H - 0.8 * H * Aktiv(i) / 5.25) - Mass.Height / 2
+                                                If Not (From dx In {-1, 0, 1} From dy In {-1, 0, 1} Where Deckt(Bild, Name, Grafik.Font, X + dx, Y + dy)).Any() Then Fehlt = Name
+                                            Next
+                                        End Using
+                                        Return Fehlt Is Nothing
+                                    End Function)
+                       Assert.True(Fehlt Is Nothing, Fehlt)
                    Finally
                        Grafik.Close()
                        GraphType = 0
@@ -334,7 +338,7 @@ Public Class AuswertungTests
     Public Sub ArbeitsbuecherHaltenJedenSektorMitKommentar()
         Ui.Run(Sub()
                    Projekt()
-                   Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "sw4_workbook.htm")
+                   Dim Datei As String = IO.Path.Combine(CurDir(), "sw4_workbook.htm")
                    Dim Haupt = MyProject.Forms.frmMain
                    Haupt.mnuBooksWorkbookRows.Enabled = True
                    Haupt.mnuBooksWorkbookColumns.Enabled = True
@@ -381,8 +385,7 @@ Public Class AuswertungTests
                        P.cmdDatabase.PerformClick()
                        ' A click on the node in row 1, column 2 of the drawn matrix: Wachstum -> Energie.
                        Dim WT As Integer = CInt(Feld("WT")), S As Integer = CInt(Feld("s")), F As Integer = CInt(Feld("f"))
-                       System.Windows.Forms.Cursor.Position = P.PointToScreen(New Point(210 + WT + S \ 2 + S + F, 60 + F))
-                       Ui.Warten(100)
+                       Ui.Zeigen(P.PointToScreen(New Point(210 + WT + S \ 2 + S + F, 60 + F)))
                        Ui.Klicken(P, "OnClick", EventArgs.Empty)
                        Assert.Contains("<b>Wirtschaftswachstum => Energiepreise:</b>", Datenbank.Html)
                        Assert.Equal({"3", "-3", "1", "-1", "-2", "2"}, Regex.Matches(Datenbank.Html, "\.5pt' align='center'><font size='[^']*'>([^<]*)<") _
@@ -408,6 +411,27 @@ Public Class AuswertungTests
                        P.Close()
                        MyScenNr = 0
                        Ausgabe.Close()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NeuesProjektBeginntBilanzenBeiSeinerStartwahl()
+        Ui.Run(Sub()
+                   Dim Ausgabe = Szenarien()
+                   Try
+                       ' Rp on  3 2 2 3 keeps that selection for Impact balances, but not for another project.
+                       HtmlFaenger.Einsetzen(MyProject.Forms.frmKomment.webKomment)
+                       Ausgabe.txtSznNr.Text = "3"
+                       Ausgabe.cmdKom.PerformClick()
+                       MyProject.Forms.frmKomment.Close()
+                       Ausgabe.Close()
+                       ScwLaden(Ui.Daten("projekt_binaer.scw"))
+                       MyProject.Forms.frmMain.mnuCiEinzel.Enabled = True
+                       MyProject.Forms.frmMain.mnuCiEinzel.PerformClick()
+                       Assert.Equal({1, 1, 1}, {Wahl(1), Wahl(2), Wahl(3)})
+                   Finally
+                       MyProject.Forms.frmSchritt.Close()
                    End Try
                End Sub)
     End Sub

@@ -281,10 +281,16 @@ Public Class BearbeitenTests
                        Haupt.mnuZusBest.Enabled = True
                        Haupt.mnuZusBest.PerformClick()
                        Wahl = MyProject.Forms.frmZusbest
-                       ' Row 2 is moderates Wachstum.
-                       Wahl.grdZus.CurrentCell = Wahl.grdZus(1, 2)
-                       Ui.Klicken(Wahl.grdZus, "OnCellClick", New DataGridViewCellEventArgs(1, 2))
-                       Assert.Equal(2, ZWahl(1))
+                       ' Row 2 is moderates Wachstum, clicked as the mouse does: marked, cleared, marked again.
+                       ' The names column stays in view each time.
+                       For Each Marke As Integer In {2, 0, 2}
+                           Dim Zelle = Wahl.grdZus.GetCellDisplayRectangle(1, 2, False)
+                           Dim Maus As New MouseEventArgs(MouseButtons.Left, 1, Zelle.X + Zelle.Width \ 2, Zelle.Y + Zelle.Height \ 2, 0)
+                           Ui.Klicken(Wahl.grdZus, "OnMouseDown", Maus)
+                           Ui.Klicken(Wahl.grdZus, "OnMouseUp", Maus)
+                           Application.DoEvents()
+                           Assert.Equal({Marke, 0}, {ZWahl(1), Wahl.grdZus.HorizontalScrollingOffset})
+                       Next
                        Haupt.mnuCiStatAtt.Enabled = True
                        Haupt.mnuCiStatAtt.PerformClick()
                        ' Wachstum's own balance is no longer asked: in 2 2 1 1 it would rather be hoch.
@@ -362,6 +368,65 @@ Public Class BearbeitenTests
                        OptDesTyp2 = False
                        OptDesTyp3 = False
                        OptDesTyp4 = False
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NeuesProjektBeginntMehrwertig()
+        Ui.Run(Sub()
+                   Projekt("projekt_binaer.scw")
+                   Dim Haupt = MyProject.Forms.frmMain
+                   Dim Edit As frmEdit = Nothing
+                   Try
+                       Haupt.mnuDesTyp.Enabled = True
+                       Haupt.mnuDesTyp.PerformClick()
+                       MyProject.Forms.frmMuster.optPol2.Checked = True
+                       MyProject.Forms.frmMuster.cmdOK.PerformClick()
+                       ' Project A, loaded next, opens with one row per variant, and Accept keeps its matrix.
+                       Projekt("projekt_a.scw")
+                       Dim A = CType(CIM.Clone(), Integer(,,,))
+                       Haupt.mnuCiBearbeiten.Enabled = True
+                       Haupt.mnuCiBearbeiten.PerformClick()
+                       Edit = MyProject.Forms.frmEdit
+                       Assert.Equal(" 3", Edit.grdEdit(5, 3).Value)
+                       Edit.cmdEnde.PerformClick()
+                       Assert.Equal(A, CIM)
+                   Finally
+                       Ui.EditorSchliessen(Edit)
+                       CimMod = False
+                       OptDesTyp1 = True
+                       OptDesTyp2 = False
+                       OptDesTyp3 = False
+                       OptDesTyp4 = False
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoeschenBehaeltGetippteNamen()
+        Ui.Run(Sub()
+                   Projekt("projekt_a.scw")
+                   Dim Haupt = MyProject.Forms.frmMain
+                   Haupt.mnuDzlBearbeiten.Enabled = True
+                   Haupt.mnuDzlBearbeiten.PerformClick()
+                   MyProject.Forms.frmJaNein.cmdJa.PerformClick()
+                   Dim Editor = MyProject.Forms.frmDzlEdit, Raster = Editor.grdDzl
+                   Try
+                       ' Technik's third variant renamed, its second deleted: the new name moves up.
+                       Tippen(Raster, 3, 4, "sehr langsam")
+                       Raster.CurrentCell = Raster(2, 4)
+                       Editor.cmdCut.PerformClick()
+                       Assert.Equal({"sehr langsam", "sehr langsam"}, {CStr(Raster(2, 4).Value), ZusName(4, 2)})
+                       ' Technik renamed, Politik deleted: Technik's new name moves to row 3.
+                       Tippen(Raster, 0, 4, "Technik")
+                       Raster.CurrentCell = Raster(0, 3)
+                       Editor.cmdCut.PerformClick()
+                       Assert.Equal({"Technik", "Technik"}, {CStr(Raster(0, 3).Value), DesName(3)})
+                   Finally
+                       Editor.cmdEnde.PerformClick()
+                       DzlMod = False
+                       CimMod = False
                    End Try
                End Sub)
     End Sub

@@ -28,7 +28,7 @@ Public Class DateiOptionenTests
         Ui.Run(Sub()
                    MatrixA()
                    Dim Aus = {OptAus1, OptAus2, OptAus3, OptAus4}
-                   Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "sw4_liste.slm")
+                   Dim Datei As String = IO.Path.Combine(CurDir(), "sw4_liste.slm")
                    Try
                        Analyse()
                        SLMSpeichern(Datei)
@@ -85,7 +85,7 @@ Public Class DateiOptionenTests
                    MatrixA()
                    Dim Leer As Boolean = OptLeersektor
                    OptLeersektor = False
-                   Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), "sw4_export.html")
+                   Dim Datei As String = IO.Path.Combine(CurDir(), "sw4_export.html")
                    Try
                        Export(Datei)
                        ' The self-blocks are all zero, so they stay blank; every other cell shows its value.
@@ -159,6 +159,7 @@ Public Class DateiOptionenTests
                 Prozess.Kill()
                 Prozess.WaitForExit()
             End If
+            Assert.Equal(0, Prozess.ExitCode)
             Return Ausgabe.Result.Trim()
         End Using
     End Function
@@ -170,7 +171,8 @@ Public Class DateiOptionenTests
         Try
             Dim Ini As String = IO.Path.Combine(Ordner, "ScenarioWizard.ini")
             IO.File.WriteAllText(Ini, "3" & vbCrLf)
-            ' Started in Spanish from the .ini, switched to German, left through File › Exit.
+            ' Started in Spanish from the .ini, shown a message box, switched to German, left through
+            ' File › Exit with exit code 0.
             Assert.Equal("3|Archivo|frmMain", Kind(Ordner, True))
             Assert.Equal("1", IO.File.ReadAllText(Ini).Trim())
             ' The next start comes up in German without asking for the language.
@@ -290,26 +292,27 @@ Public Class DateiOptionenTests
 End Class
 
 ''' <summary>
-''' The test assembly started as a program (by DateiOptionenTests.Kind): starts the main window in
-''' the working folder and prints the language, the File menu and the open windows; with "ende"
-''' it then switches to German and leaves through File › Exit, which ends the process.
+''' The test assembly started as a program (by DateiOptionenTests.Kind): starts the program as its
+''' own Main does in the working folder and, once the main window is shown, prints the language,
+''' the File menu and the open windows. With "ende" it then loads an empty project file (its
+''' message box closed as OK does), switches to German and leaves through File › Exit, which ends
+''' the process.
 ''' </summary>
 Friend Module Kindprozess
     Sub Main(ByVal Args() As String)
         Dim Haupt = MyProject.Forms.frmMain
-        Haupt.Show()
-        Dim Ende As Date = Now.AddSeconds(4)
-        While Now < Ende
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Console.WriteLine(Sprache & "|" & Haupt.mnuDatei.Text & "|" & String.Join(",", System.Windows.Forms.Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name)))
-        If Args.Length > 0 Then
-            Sprache_Deutsch()
-            Haupt.mnuEnde.PerformClick()
-            System.Windows.Forms.Application.DoEvents()
-            MyProject.Forms.frmJaNein.cmdJa.PerformClick()
-            Console.WriteLine("nicht beendet")
-        End If
+        AddHandler Haupt.Shown, Sub()
+                                    Console.WriteLine(Sprache & "|" & Haupt.mnuDatei.Text & "|" & String.Join(",", System.Windows.Forms.Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name)))
+                                    If Args.Length = 0 Then Environment.Exit(0)
+                                    Ui.MeldungenSchliessen()
+                                    IO.File.WriteAllText("leer.scw", "")
+                                    ScwLaden(IO.Path.GetFullPath("leer.scw"))
+                                    Sprache_Deutsch()
+                                    Haupt.mnuEnde.PerformClick()
+                                    System.Windows.Forms.Application.DoEvents()
+                                    MyProject.Forms.frmJaNein.cmdJa.PerformClick()
+                                    Console.WriteLine("nicht beendet")
+                                End Sub
+        MyProject.Application.Run(Args)
     End Sub
 End Module

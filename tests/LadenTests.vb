@@ -23,7 +23,7 @@ Public Class LadenTests
                    Assert.Equal("projekt_grenzfall.scw", CIMDateiName)
                    Assert.True(EssayFlag)
 
-                   Dim Kopie As String = IO.Path.Combine(IO.Path.GetTempPath(), "projekt_grenzfall.scw")
+                   Dim Kopie As String = IO.Path.Combine(CurDir(), "projekt_grenzfall.scw")
                    ScwSpeichern(Kopie)
                    Assert.Equal(IO.File.ReadAllLines(Ui.Daten("projekt_grenzfall.scw")), IO.File.ReadAllLines(Kopie))
                End Sub)
@@ -52,7 +52,6 @@ Public Class LadenTests
                    ScwLaden(Ui.Daten("projekt_a.scw"))
                    Dim Vorher As Integer = Ui.Meldungen
                    ScwLaden(Ui.Daten("projekt.dzl"))
-                   Ui.Warten(500)
                    Assert.False(DZLOpen)
                    Assert.Equal(2, Ui.Meldungen - Vorher)
                    Assert.Equal(4, DesZahl)

@@ -33,8 +33,7 @@ Public Class MonoFensterTests
                    Assert.Equal(3, SznZahl)
                    MyProject.Forms.frmSAusgabe.cmdFilter.PerformClick()
                    Dim Filter = MyProject.Forms.frmZusbest
-                   Ui.Warten(200)
-                   Assert.True(Filter.grdZus.Width > Filter.grdZus.Columns(0).Width + Filter.grdZus.Columns(1).Width)
+                   Assert.True(Ui.WartenBis(Function() Filter.grdZus.Width > Filter.grdZus.Columns(0).Width + Filter.grdZus.Columns(1).Width))
                    ' Row 2 is "moderates Wachstum": only " 2 1 2 2" has it.
                    Filter.grdZus.CurrentCell = Filter.grdZus(1, 2)
                    GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
@@ -44,6 +43,7 @@ Public Class MonoFensterTests
                    Assert.Equal(3, SznZahl)
                    Assert.Equal(1, FilterContext)
                    Assert.False(ForceFlag)
+                   MyProject.Forms.frmSAusgabe.Close()
                End Sub)
     End Sub
 

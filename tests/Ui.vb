@@ -23,6 +23,7 @@ Friend Module Ui
         Dim Fertig As New ManualResetEvent(False)
         Auftraege.Add(Sub()
                           Try
+                              Aufraeumen()
                               Auftrag()
                               Application.DoEvents()
                           Catch ex As Exception
@@ -41,10 +42,23 @@ Friend Module Ui
         Next
     End Sub
 
-    ''' <summary>Starts the main window as the program does, in English (the .ini names 2).</summary>
+    ''' <summary>
+    ''' Starts the main window as the program does, in English (the .ini names 2), in a working
+    ''' folder of this run's own, and waits until its Shown handler, splash included, is through.
+    ''' </summary>
     Private Sub Starten()
         System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(False)
+        Dim Ordner As String = IO.Path.Combine(IO.Path.GetTempPath(), "sw4_test_" & Diagnostics.Process.GetCurrentProcess().Id)
+        IO.Directory.CreateDirectory(Ordner)
+        IO.Directory.SetCurrentDirectory(Ordner)
         IO.File.WriteAllText("ScenarioWizard.ini", "2" & vbCrLf)
+        MeldungenSchliessen()
+        MyProject.Forms.frmMain.Show()
+        WartenBis(Function() Sprache <> 0)
+    End Sub
+
+    ''' <summary>From now on closes each message box (as OK does) and answers frmMain's save dialog.</summary>
+    Sub MeldungenSchliessen()
         Dim Schliesser As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler Schliesser.Tick, Sub()
                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
@@ -56,12 +70,18 @@ Friend Module Ui
                                         If Speichern IsNot Nothing Then SpeichernUnter()
                                     End Sub
         Schliesser.Start()
-        MyProject.Forms.frmMain.Show()
-        Dim Ende As Date = Now.AddSeconds(5)
-        While Now < Ende
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
+    End Sub
+
+    ''' <summary>
+    ''' Closes what an earlier test left open, as a user would (the matrix editor without asking),
+    ''' so that no test starts with another's windows on the screen.
+    ''' </summary>
+    Private Sub Aufraeumen()
+        CimOpen = False
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If f IsNot MyProject.Forms.frmMain Then f.Close()
+        Next
+        Application.DoEvents()
     End Sub
 
     ''' <summary>The path the next save dialog of frmMain is answered with; a test can't click it.</summary>
@@ -81,13 +101,21 @@ Friend Module Ui
         Return Typ.GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Objekt)
     End Function
 
-    ''' <summary>Lets queued window messages run, e.g. Shown or Paint.</summary>
-    Sub Warten(ByVal Millisekunden As Integer)
-        Dim Ende As Date = Now.AddMilliseconds(Millisekunden)
-        While Now < Ende
+    ''' <summary>Lets window messages (e.g. Shown or Paint) run until Bedingung holds, for at most a minute.</summary>
+    Function WartenBis(ByVal Bedingung As Func(Of Boolean)) As Boolean
+        Dim Ende As Date = Now.AddMinutes(1)
+        Do
             Application.DoEvents()
+            If Bedingung() Then Return True
             Thread.Sleep(10)
-        End While
+        Loop While Now < Ende
+        Return False
+    End Function
+
+    ''' <summary>Puts the mouse on Punkt (screen coordinates) and waits until the display has it there.</summary>
+    Sub Zeigen(ByVal Punkt As Drawing.Point)
+        System.Windows.Forms.Cursor.Position = Punkt
+        WartenBis(Function() System.Windows.Forms.Cursor.Position = Punkt)
     End Sub
 
     ''' <summary>Loads project A as the only project (no ensemble).</summary>
