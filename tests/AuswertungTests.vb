@@ -288,12 +288,15 @@ Public Class AuswertungTests
                                         Using Bild As New Bitmap(Grafik.ClientSize.Width, Grafik.ClientSize.Height), G = Graphics.FromImage(Bild), Z = Grafik.CreateGraphics()
                                             G.CopyFromScreen(Grafik.PointToScreen(Point.Empty), Point.Empty, Bild.Size)
                                             Fehlt = Nothing
-                                            For i As Integer = 3 To 0 Step -1
+                                            For i As Integer = 0 To 3
                                                 Dim Name As String = DesNameK(i + 1)
                                                 Dim Mass = Z.MeasureString(Name, Grafik.Font)
                                                 Dim X As Single = CInt(0.1 * H + 0.85 * H * Passiv(i) / 5.25) - Mass.Width / 2
                                                 Dim Y As Single = CInt(0.85 * H - 0.8 * H * Aktiv(i) / 5.25) - Mass.Height / 2
-                                                If Not (From dx In {-1, 0, 1} From dy In {-1, 0, 1} Where Deckt(Bild, Name, Grafik.Font, X + dx, Y + dy)).Any() Then Fehlt = Name
+                                                If Not (From dx In {-1, 0, 1} From dy In {-1, 0, 1} Where Deckt(Bild, Name, Grafik.Font, X + dx, Y + dy)).Any() Then
+                                                    Fehlt = Name
+                                                    Exit For
+                                                End If
                                             Next
                                         End Using
                                         Return Fehlt Is Nothing
