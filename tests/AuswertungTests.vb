@@ -21,10 +21,9 @@ Public Class AuswertungTests
         "mittlerer Fortschritt 1", "langsamer Fortschritt 1"}
 
     Private Shared Sub Projekt()
-        EnsZahl = 0
         MyProject.Forms.frmSAusgabe.Close()
         MyProject.Forms.frmAusgabe.Close()
-        ScwLaden(Ui.Daten("projekt_a.scw"))
+        Ui.Projekt()
         For i As Integer = 1 To DesZahl
             ZWahl(i) = 0
         Next

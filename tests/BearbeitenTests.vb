@@ -3,9 +3,8 @@ Imports ScenarioWizard4.My
 Public Class BearbeitenTests
 
     Private Shared Sub Projekt(ByVal Datei As String)
-        EnsZahl = 0
         NumberFlag = True
-        ScwLaden(Ui.Daten(Datei))
+        Ui.Projekt(Datei)
     End Sub
 
     ''' <summary>Runs over every cell (i, j, k, m) of the current matrix.</summary>

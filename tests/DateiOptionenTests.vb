@@ -8,9 +8,8 @@ Public Class DateiOptionenTests
 
     ''' <summary>Loads project A and returns its matrix as one flat list.</summary>
     Private Shared Function MatrixA() As Integer()
-        EnsZahl = 0
         CimMod = False
-        ScwLaden(Ui.Daten("projekt_a.scw"))
+        Ui.Projekt()
         Return CIM.Cast(Of Integer).ToArray()
     End Function
 

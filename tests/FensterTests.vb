@@ -71,7 +71,7 @@ Public Class FensterTests
     ''' <summary>Clicks a label the presenter made, with the mouse on it: its handlers read the position.</summary>
     Private Shared Sub Zeigen(ByVal Ziel As Label)
         Ui.Zeigen(Ziel.PointToScreen(New Drawing.Point(Ziel.Width \ 2, Ziel.Height \ 2)))
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ziel, {EventArgs.Empty})
+        Ui.Klicken(Ziel, "OnClick", EventArgs.Empty)
     End Sub
 
 End Class

@@ -118,10 +118,10 @@ Friend Module Ui
         WartenBis(Function() System.Windows.Forms.Cursor.Position = Punkt)
     End Sub
 
-    ''' <summary>Loads project A as the only project (no ensemble).</summary>
-    Sub Projekt()
+    ''' <summary>Loads a project of tests/Daten, project A unless named, as the only project (no ensemble).</summary>
+    Sub Projekt(Optional ByVal Datei As String = "projekt_a.scw")
         EnsZahl = 0
-        ScwLaden(Daten("projekt_a.scw"))
+        ScwLaden(Daten(Datei))
     End Sub
 
     ''' <summary>Raises a control's event as a click or key would, through its protected On... method.</summary>
