@@ -358,6 +358,7 @@ Partial Module Auswertung
 				End If
 			Next k
 		Loop While Not wechsel
+		Hilf = 0
 		'UPGRADE_WARNING: Die Obergrenze einer For-Schleife wurde geändert. Klicken Sie hier für weitere Informationen: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
 		For k = 1 To SznZahl
 			' Once the sort is done, the last index whose W reaches WTmin becomes the new count.
