@@ -21,6 +21,7 @@ Partial Module Auswertung
         Dim x As Single, anz As Long
         Dim grptext(200) As String
         Dim Quorum As Single
+        Dim SznGefunden As Boolean
 
         ReDim gList(10000)
         ReDim SznList(10000)
@@ -259,8 +260,15 @@ Partial Module Auswertung
             frmEdit.cmdAb.Visible = False
             frmEdit.cmdEnde.Visible = False
             frmEdit.cmdDruck.Visible = True
-            ' At this point SznZahl holds the count from the last forced pass only.
-            If SznZahl = 0 Then
+            ' At this point SznZahl holds the count from the last forced pass only, so every
+            ' forced state is checked through AFlag.
+            SznGefunden = False
+            For i = 1 To DesZahl
+                For k = 1 To ZusZahl(i)
+                    If AFlag(i, k) Then SznGefunden = True
+                Next k
+            Next i
+            If Not SznGefunden Then
                 If Not ProtFlag Then
                     frmSAusgabe.Close()
                 End If
