@@ -799,7 +799,7 @@ Partial Module Auswertung
 
                 NoteTxt = NoteTxt & "<tr><td>" & DesName(Folge(i)) & _
                 "</td><td>" & ZusName(Folge(i), Wahl(Folge(i))) & "</td><td align='center'>" & _
-                Str(Impact(i)) & "</td><tr>"
+                Str(Impact(i)) & "</td></tr>"
 
                 If Impact(i) = 0 Then l = l + 1
                 If Impact(i) < MinImp Then MinImp = Impact(i)
@@ -808,7 +808,7 @@ Partial Module Auswertung
         Next i
 
         NoteTxt = NoteTxt & "<tr><td style='border-top:solid windowtext .5pt'></td><td style='border-top:solid windowtext .5pt'>" & _
-        "</td><td style='border-top:solid windowtext .5pt'></td><tr>"
+        "</td><td style='border-top:solid windowtext .5pt'></td></tr>"
 
 
         NoteTxt = NoteTxt & "</table></p><br>"
@@ -825,7 +825,7 @@ Partial Module Auswertung
 
                 NoteTxt = NoteTxt & "Für den Deskriptor "
                 For i = 1 To DesZahl
-                    If (Impact(i) = 0) And ((ZWahl(Folge(i)) = 0) Or (Not ForceFlag)) And ZusZahl(Folge(i)) And (Not UseEQ(Folge(i))) Then _
+                    If (Impact(i) = 0) And ((ZWahl(Folge(i)) = 0) Or (Not ForceFlag)) And (ZusZahl(Folge(i)) > 1) And (Not UseEQ(Folge(i))) Then _
                     NoteTxt = NoteTxt & "'" & DesName(Folge(i)) & "'"
                 Next i
                 NoteTxt = NoteTxt & " wird die angenommene Variante allerdings nur verhältnismäßig schwach durch " & _
@@ -839,7 +839,7 @@ Partial Module Auswertung
                 NoteTxt = NoteTxt & "Für die Deskriptoren "
                 j = 0
                 For i = 1 To DesZahl
-                    If (Impact(i) = 0) And ((ZWahl(Folge(i)) = 0) Or (Not ForceFlag)) And (Not UseEQ(Folge(i))) Then
+                    If (Impact(i) = 0) And ((ZWahl(Folge(i)) = 0) Or (Not ForceFlag)) And (ZusZahl(Folge(i)) > 1) And (Not UseEQ(Folge(i))) Then
                         j = j + 1
                         NoteTxt = NoteTxt & "'" & DesName(Folge(i)) & "'"
                         ' Same list pattern as the inconsistency list. j counts only the

@@ -661,7 +661,7 @@ Partial Module Auswertung
                 s = s & "<td>" & DesName(firm_i(i)) & "</td>"
                 s = s & "<td>" & ZusName(firm_i(i), Wahl(firm_i(i))) & "</td>"
                 s = s & "<td align='center'>" & Str(Kosten(i)) & "</td>"
-                s = s & "<tr>"
+                s = s & "</tr>"
                 ' anz counts the listed descriptors with consistency value 0, the weakest
                 ' consistent ones. jung ends as the lowest listed value, or 0 if none is negative.
                 If Kosten(i) = 0 Then anz = anz + 1
@@ -672,7 +672,7 @@ Partial Module Auswertung
         s = s & "<td style='border-top:solid windowtext .5pt'></td>"
         s = s & "<td style='border-top:solid windowtext .5pt'></td>"
         s = s & "<td style='border-top:solid windowtext .5pt'></td>"
-        s = s & "<tr>"
+        s = s & "</tr>"
         s = s & "</table><br>"
 
         ' With no inconsistent descriptor, descriptors whose value is 0 are named as weakly

@@ -489,14 +489,14 @@ Partial Module Auswertung
             ' Rows leave out single-option factors, forced factors and factors without incoming
             ' impacts. x and zz are counted over the listed rows only.
             If ZusZahl(Reihenfolge(j)) > 1 And (ZWahl(Reihenfolge(j)) = 0 Or ForceFlag = False) And TabEx(Reihenfolge(j)) = False Then
-                Rep += "<tr><td>" & DesName(Reihenfolge(j)) & "</td><td>" & ZusName(Reihenfolge(j), Wahl(Reihenfolge(j))) & "</td><td align='center'>" & Str(MinArr(j)) & "</td><tr>"
+                Rep += "<tr><td>" & DesName(Reihenfolge(j)) & "</td><td>" & ZusName(Reihenfolge(j), Wahl(Reihenfolge(j))) & "</td><td align='center'>" & Str(MinArr(j)) & "</td></tr>"
                 ' x counts listed factors whose choice only ties its best rival.
                 If MinArr(j) = 0 Then x = x + 1
                 ' zz is the lowest listed margin. It starts at 0, so it is never positive.
                 If MinArr(j) < zz Then zz = MinArr(j)
             End If
         Next
-        Rep += "<tr><td style='border-top:solid windowtext .5pt'></td><td style='border-top:solid windowtext .5pt'></td><td style='border-top:solid windowtext .5pt'></td><tr>"
+        Rep += "<tr><td style='border-top:solid windowtext .5pt'></td><td style='border-top:solid windowtext .5pt'></td><td style='border-top:solid windowtext .5pt'></td></tr>"
         Rep += "</table><br>"
         '*************************************************************************
 

@@ -165,6 +165,7 @@ Public Class AuswertungTests
                                Assert.Contains("<td bgcolor='#DDDDDD'>" & DesName(i) & ":</td><td bgcolor='#EEEEEE'>" & Varianten(0)(i - 1) & "</td>", Bericht.Html)
                            Next
                            Assert.Contains(Fazit(s), Bericht.Html)
+                           Assert.DoesNotContain("</td><tr>", Bericht.Html)
                            MyProject.Forms.frmKomment.Close()
                        Next
                    Finally
