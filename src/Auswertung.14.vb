@@ -684,7 +684,7 @@ Partial Module Auswertung
             If anz = 1 Then
                 s = s & "The support of the assumption of descriptor "
                 For i = 1 To DesZahl
-                    If (Kosten(i) = 0 And (ZWahl(firm_i(i)) = 0 Or Not ForceFlag)) And ZusZahl(firm_i(i)) And (Not feld(firm_i(i))) Then
+                    If (Kosten(i) = 0 And (ZWahl(firm_i(i)) = 0 Or Not ForceFlag)) And ZusZahl(firm_i(i)) > 1 And (Not feld(firm_i(i))) Then
                         s = s & "'" & DesName(firm_i(i)) & "'"
                     End If
                 Next i
@@ -695,7 +695,7 @@ Partial Module Auswertung
                 s = s & "The support of the assumptions of descriptors "
                 jung = 0
                 For i = 1 To DesZahl
-                    If Kosten(i) = 0 And (ZWahl(firm_i(i)) = 0 Or Not ForceFlag) And Not feld(firm_i(i)) Then
+                    If Kosten(i) = 0 And ZusZahl(firm_i(i)) > 1 And (ZWahl(firm_i(i)) = 0 Or Not ForceFlag) And Not feld(firm_i(i)) Then
                         jung = jung + 1
                         s = s & "'" & DesName(firm_i(i)) & "'"
                         ' Same separator scheme as the inconsistent-descriptor list. It relies on
