@@ -385,7 +385,7 @@ Partial Module Auswertung
         End If
         ' Pfeil nach Links erstellen
         If Grad < 4 Then
-            Y = Y & "<td>&nbsp;</td>"
+            Y = Y & "<td>&nbsp;</td><td>&nbsp;</td>"
         Else
             If B_Diag(4) > 0 Then
                 If NumberFlag Then
