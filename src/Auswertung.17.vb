@@ -187,6 +187,8 @@ Partial Module Auswertung
         ' plus a 15 pixel margin. The form only ever shrinks to this width.
         Breite1 = swidth1 + Breite1 + Breite2 + 15
         If frmGrafik.Width > Breite1 Then frmGrafik.Width = Breite1
+        Pen1.Dispose()
+        Z1.Dispose()
 
     End Sub
 
