@@ -341,6 +341,8 @@ Partial Module Auswertung
                                     For i = 1 To ZusZahl(j)
                                         frmSchritt.grdSchritt(l + i, XS).Style.BackColor = Color.LightGray
                                         frmSchritt.grdSchritt(l + i, XS).Style.ForeColor = Color.Gray
+                                        If Not NumberFlag And CIM(MB, NB, j, i) > 0 Then frmSchritt.grdSchritt(l + i, XS).Style.ForeColor = Color.Green
+                                        If Not NumberFlag And CIM(MB, NB, j, i) < 0 Then frmSchritt.grdSchritt(l + i, XS).Style.ForeColor = Color.Red
                                     Next i
                                 End If
                                 l = l + ZusZahl(j) + 1

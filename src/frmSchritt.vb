@@ -169,6 +169,8 @@ Friend Class frmSchritt
                                 For Diag_K = 1 To ZusZahl(Diag_Group)
                                     grdSchritt(Diag_G + Diag_K, k - m + s + 4).Style.BackColor = Color.LightGray
                                     grdSchritt(Diag_G + Diag_K, k - m + s + 4).Style.ForeColor = Color.Gray
+                                    If Not NumberFlag And CIM(l, s, Diag_Group, Diag_K) > 0 Then grdSchritt(Diag_G + Diag_K, k - m + s + 4).Style.ForeColor = Color.Green
+                                    If Not NumberFlag And CIM(l, s, Diag_Group, Diag_K) < 0 Then grdSchritt(Diag_G + Diag_K, k - m + s + 4).Style.ForeColor = Color.Red
                                 Next Diag_K
 
                             End If
