@@ -47,8 +47,8 @@ Partial Module Auswertung
         ' The sum of the logarithms is the logarithm of the number of scenarios. The limit 43.668
         ' is ln(2^63), so the product computed below would overflow Long. For example, 20
         ' descriptors with 9 variants each give 43.9 and the run is aborted. The check applies
-        ' only when Solver is set.
-        If Solver And z_Overflow > 43.668 Then
+        ' whatever Solver is set to.
+        If z_Overflow > 43.668 Then
             frmProgress.Close()
             MsgBox(X_Overflow)
             Exit Sub
