@@ -222,6 +222,7 @@ Partial Module Auswertung
                     ' 10000, further hits are written into slot 10000, and the report adds a note.
                     If SznZahl < 10000 Then SznZahl = SznZahl + 1
                     For ZusFakT = 1 To EnsZahl
+                        SListImG_i(SznZahl, ZusFakT) = False
                         If KonFlag Then
                             If SichList(ZusFakT) Then SListImG_i(SznZahl, ZusFakT) = True
                         End If
