@@ -303,8 +303,8 @@ Partial Module Auswertung
         Mark = 0.86 * Width / (1.2 * YWert(0))
         x1 = 0.1 * Width + Len_I
         y1 = 0.05 * Height + Offset
-        x2 = 0.87 * Width + Len_I
-        y2 = 0.7 * Height + Offset
+        x2 = 0.87 * Width
+        y2 = 0.7 * Height
 
         'Zeichnen eines Rechtecks
         Gr_S.DrawRectangle(Ze, x1, y1, x2, y2)
@@ -320,7 +320,11 @@ Partial Module Auswertung
         Next
 
         'Sonderfall: alle Werte sind 0, dann wird nichts ausgegeben
-        If YMin = YMax Then Exit Sub
+        If YMin = YMax Then
+            Ze.Dispose()
+            Gr_S.Dispose()
+            Exit Sub
+        End If
 
         YMax = 1.03 * YMax
         YMin = 1.05 * YMin
@@ -417,6 +421,9 @@ Partial Module Auswertung
             Next k
             Length_I += 1
         Next i
+
+        Ze.Dispose()
+        Gr_S.Dispose()
 
     End Sub
 
