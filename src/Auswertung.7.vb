@@ -543,7 +543,8 @@ Partial Module Auswertung
                     var.W(var.SznZahl) = 0
                     For i As Integer = 1 To var.DesZahl
                         For j As Integer = 1 To var.DesZahl
-                            var.W(var.SznZahl) = var.W(var.SznZahl) + var.CIM(i, AktuellerZug(i), j, AktuellerZug(j))
+                            If (var.ZWahl(j) = 0) Or (var.ForceFlag = False) Then _
+                                var.W(var.SznZahl) = var.W(var.SznZahl) + var.CIM(i, AktuellerZug(i), j, AktuellerZug(j))
                         Next j
                     Next i
 
