@@ -261,9 +261,9 @@ Partial Module Auswertung
 
                         If AS_Flag Then
                             Imax_akt = Imax_akt + 1
-                            ' ProfDatA also holds 1000 rows, and this pass aborts when the count
-                            ' reaches 1000.
-                            If Imax_akt = 1000 Then
+                            ' ProfDatA also holds 1000 rows, and this pass aborts once the count
+                            ' passes 1000.
+                            If Imax_akt > 1000 Then
                                 MsgBox(X_EinflAna_MaxSzen)
                                 frmProgress.Close()
                                 GoTo Weg2
