@@ -352,8 +352,9 @@ Module Bearbeiten
         Dim fontStardardMatrix As Font = New System.Drawing.Font("Arial", sGradStandardFont, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
         ' Heights are measured at 10 pt, and text height grows in proportion to point size. The
-        ' height-based size is therefore 10 * area height / line height / (DesHMax + 2). Example:
-        ' a 15-unit line in a 600-unit area with 38 columns gives 10.
+        ' height-based size is therefore 10 * area height / line height / (ZusHMax + 2), where
+        ' ZusHMax counts the printed rows. Example: a 15-unit line in a 600-unit area with 38 rows
+        ' gives 10.
         HspOut = 0
         For m1 = 1 To DesZahl
             If HspOut < g.MeasureString(DesName(m1), fontStardardMatrix).Height Then
@@ -367,7 +368,11 @@ Module Bearbeiten
         Next m1
 
         'Schriftgrad nach der Hoehe
-        Mformat = 10 * (y2 - y1) / HspOut / (DesHMax + 2)
+        ZusHMax = DesZahl
+        For m1 = 1 To DesZahl
+            ZusHMax = ZusHMax + ZusZahl(m1)
+        Next m1
+        Mformat = 10 * (y2 - y1) / HspOut / (ZusHMax + 2)
 
         'Breite der Spalte Deskriptoren
         DesBMax = 0
@@ -500,7 +505,7 @@ Module Bearbeiten
         For m1 = 1 To DesZahl
             DesHMax = DesHMax - HspOut - 1
             For zz = 1 To ZusZahlD(m1)
-                ZusBMax0 = ZusBMax0 - HspOut
+                ZusBMax0 = ZusBMax0 - ZusBMax
                 DesHMax = DesHMax - HspOut - 1
             Next zz
             If m1 < SpalZahl Then
@@ -1310,9 +1315,9 @@ Module Bearbeiten
                         z = 0
                         For i = 1 To ZusZahl(x)
                             y = y + 1
-                            ' Row sums are taken from the displayed cell text through Val. The
-                            ' column indices follow the GenCI layout.
-                            z = z + Val(frmEdit.grdEdit.Item(y, s).Value)
+                            ' Row sums are taken from the displayed cell text, with symbol text
+                            ' counted by its signs. The column indices follow the GenCI layout.
+                            z = z + ZellWert(frmEdit.grdEdit.Item(y, s).Value)
                         Next i
 
                         ' Sektoren mit Zeilensumme ungleich Null markieren
@@ -1327,6 +1332,14 @@ Module Bearbeiten
             .Visible = True
         End With
     End Sub
+
+    'Zahlenwert einer Zelle, auch bei Darstellung mit Plus-/Minuszeichen
+    Private Function ZellWert(ByVal v As Object) As Integer
+        Dim t As String = Trim(Convert.ToString(v))
+        If t <> "" And t.Replace("+", "") = "" Then Return t.Length
+        If t <> "" And t.Replace("-", "") = "" Then Return -t.Length
+        Return CInt(Val(t))
+    End Function
 
 
     'Unterprogramm wird gerufen, wenn die Matrix transponiert werden soll
@@ -1894,6 +1907,7 @@ Module Bearbeiten
         OptDesTyp1 = True
         OptDesTyp2 = False
         OptDesTyp3 = False
+        OptDesTyp4 = False
         SznZahl = 0
         EnsZahl = 0
         Imax = 0

@@ -209,6 +209,14 @@ Public Class BearbeitenTests
                        Assert.Equal({"1,7", "2,7", "3,7"}, Edit.grdEdit.SelectedCells.Cast(Of DataGridViewCell) _
                                     .Select(Function(z) z.ColumnIndex & "," & z.RowIndex).OrderBy(Function(s) s))
                        Ui.EditorSchliessen(Edit)
+                       ' The sign view shows "-", "+", "+" there: the check counts the signs.
+                       NumberFlag = False
+                       Haupt.mnuStandardTest.PerformClick()
+                       Edit = MyProject.Forms.frmEdit
+                       Assert.Equal({"1,7", "2,7", "3,7"}, Edit.grdEdit.SelectedCells.Cast(Of DataGridViewCell) _
+                                    .Select(Function(z) z.ColumnIndex & "," & z.RowIndex).OrderBy(Function(s) s))
+                       Ui.EditorSchliessen(Edit)
+                       NumberFlag = True
                        ' Its sum 1 over three variants: all times 3, then the segment's mean taken off.
                        Haupt.mnuStandardExec.PerformClick()
                        Assert.True(MyProject.Forms.frmJaNein.Visible)
@@ -219,6 +227,7 @@ Public Class BearbeitenTests
                        Jede(Sub(i, j, k, m) If Not (i = 2 And j = 1 And k = 1) Then Assert.Equal(3 * A(i, j, k, m), CIM(i, j, k, m)))
                    Finally
                        Ui.EditorSchliessen(Edit)
+                       NumberFlag = True
                        CimMod = False
                    End Try
                End Sub)
