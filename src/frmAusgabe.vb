@@ -162,6 +162,9 @@ Friend Class frmAusgabe
             dasformat _
             )
 
+        Druckfont.Dispose()
+        dasformat.Dispose()
+
         ' Steuerung des Seitenumbruch
         If ZeichenZahl < DruckString.Length Then
             ' Rest der Ausgabe für die Folgeseite
