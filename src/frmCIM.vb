@@ -59,7 +59,7 @@ Public Class frmCIM
         xend = xstart + (cfield * DesZahl)
         yend = ystart + ((cfield + 1) * DesZahl)
 
-        If xpos > xstart And xpos < xend And ypos > ystart And ypos < yend Then
+        If NaviFlag = 1 And xpos > xstart And xpos < xend And ypos > ystart And ypos < yend Then
             ' Adding 0.5 before rounding maps a position inside a cell to the cell's 1-based
             ' index. Example with cfield 10 and xstart 70: x = 95 gives 2.5 + 0.5 = 3, so column
             ' 3.
@@ -412,6 +412,7 @@ Public Class frmCIM
         End If
 
         If ZusZahl(ZRow) > 8 Then
+            lblRowVar9.AutoSize = True
             lblRowVar9.Text = ZusName(ZRow, 9)
             If lblRowVar9.Width > rowheadmax Then rowheadmax = lblRowVar9.Width
             lblRowVar9.Visible = True
@@ -885,12 +886,12 @@ Public Class frmCIM
             ' Val and Str step the number by one. There is no range limit in this mode.
             grdData.CurrentCell.Value = Str(Val(grdData.CurrentCell.Value) + 1)
         Else
-            ' In sign mode, the number of signs is the magnitude and an OrangeRed cell counts as
+            ' In sign mode, the number of signs is the magnitude and an OrangeRed or Red cell counts as
             ' negative. The value stays within -3..3. Example: "--" in OrangeRed is -2 and becomes
             ' "-". Setting Value raises CellValueChanged, which stores the result in CIM before
             ' GenGrid redraws.
             valtext = Len(grdData.CurrentCell.Value)
-            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Then valtext = -valtext
+            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Or grdData.CurrentCell.Style.ForeColor = Color.Red Then valtext = -valtext
             If (valtext < 3) Then valtext = valtext + 1
             If valtext < 0 Then grdData.CurrentCell.Value = StrDup(Math.Abs(valtext), "-")
             If valtext >= 0 Then grdData.CurrentCell.Value = StrDup(valtext, "+")
@@ -916,7 +917,7 @@ Public Class frmCIM
             ' Mirror of cmdPlus, lowering by one down to -3. Example: "+" becomes empty, shown in
             ' black, meaning 0.
             valtext = Len(grdData.CurrentCell.Value)
-            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Then valtext = -valtext
+            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Or grdData.CurrentCell.Style.ForeColor = Color.Red Then valtext = -valtext
             If valtext > -3 Then valtext = valtext - 1
             If valtext < 0 Then grdData.CurrentCell.Value = StrDup(Math.Abs(valtext), "-")
             If valtext >= 0 Then grdData.CurrentCell.Value = StrDup(valtext, "+")
@@ -1056,6 +1057,8 @@ Public Class frmCIM
         If DesFlag = 1 Then
             g.DrawRectangle(myPen, cmdDes.Left + cmdDes.Width + 9, 3, txtDesCol.Left + txtDesCol.Width - (cmdDes.Left + cmdDes.Width) - 3 - 1, txtSector.Top + txtSector.Height + 2)
         End If
+        myPen.Dispose()
+        g.Dispose()
     End Sub
 
     Private Sub cmdNavL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNavL.Click

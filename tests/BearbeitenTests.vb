@@ -181,8 +181,19 @@ Public Class BearbeitenTests
                        Sektor.cmdMinus.PerformClick()
                        Tippen(Sektor.grdData, 0, 0, "3")
                        Assert.Equal({3, 0}, {CIM(1, 1, 3, 1), CIM(1, 1, 3, 2)})
+                       ' In the sign view a typed "--" stands for -2, and Plus takes it to -1.
+                       Sektor.Close()
+                       NumberFlag = False
+                       Haupt.mnuCISector.PerformClick()
+                       Sektor = MyProject.Forms.frmCIM
+                       Sektor.cboRow.SelectedIndex = 0
+                       Sektor.cboCol.SelectedIndex = 2
+                       Tippen(Sektor.grdData, 1, 0, "--")
+                       Sektor.cmdPlus.PerformClick()
+                       Assert.Equal(-1, CIM(1, 1, 3, 2))
                    Finally
                        Sektor.Close()
+                       NumberFlag = True
                        CimMod = False
                    End Try
                End Sub)
