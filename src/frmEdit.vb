@@ -154,6 +154,7 @@ Friend Class frmEdit
             Dim Ergebnis As DialogResult
             Dim DruckDialog As New PrintDialog
             DruckDokument.DefaultPageSettings.Landscape = True
+            RemoveHandler DruckDokument.PrintPage, AddressOf DruckGrafik
             AddHandler DruckDokument.PrintPage, AddressOf DruckGrafik
 
             'Drucker und Seiteneinstellungs-Dlg als Dialog anzeigen
@@ -507,7 +508,7 @@ Friend Class frmEdit
             row = grdEdit.CurrentCell.RowIndex
             If col = 0 And row > 0 Then
                 If OptDesTyp1 Then
-                    If row = 2 Then Exit Sub
+                    If row < 3 Then Exit Sub
                     ' Maps the row to descriptor zr and state zzr, where zzr = 0 marks a header
                     ' row. With ZusZahl = (2, 3), row 3 is (1,1), row 5 is the header of
                     ' descriptor 2 and row 6 is (2,1).
@@ -551,7 +552,7 @@ Friend Class frmEdit
             If col = 0 And row > 0 Then
                 '*** Linker Block
                 If OptDesTyp1 Then
-                    If row = 2 Then Exit Sub
+                    If row < 3 Then Exit Sub
                     zr = 1
                     zzr = -1
                     For i = 1 To row - 1

@@ -248,6 +248,10 @@ Public Class AuswertungTests
                        ' Rows 3 and 8: "hohes Wachstum" and "stabile Preise" against the other descriptors' variants.
                        Assert.Equal("||||-50|50||100|-100||100|-50|-50", Zeile(Edit.grdEdit, 3))
                        Assert.Equal("50|-100|50|||||50|-50||50|-100|50", Zeile(Edit.grdEdit, 8))
+                       ' The second row's label names no variant: a right-click there opens no chart.
+                       Edit.grdEdit.CurrentCell = Edit.grdEdit(0, 1)
+                       Ui.Klicken(Edit.grdEdit, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                       Assert.Empty(Application.OpenForms.OfType(Of frmGrafik)())
                        Ui.EditorSchliessen(Edit)
                        Ausgabe.Close()
 
