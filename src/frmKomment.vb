@@ -43,7 +43,7 @@ Public Class frmKomment
 
         Dim dat As Integer
         ' Saves as a diagram while frmSchritt is visible, otherwise as a comment report.
-        If Me.Text = X_frmSchritt_Komm Or frmSchritt.Visible Then
+        If (Me.Text = X_frmSchritt_Komm Or frmSchritt.Visible) And Me.Text <> X_WorkBook_16 Then
             dlgFileSave.FileName = ""
             dlgFileSave.Filter = "htm-Files|*.htm"
             dlgFileSave.FilterIndex = 1
