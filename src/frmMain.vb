@@ -118,8 +118,8 @@ Partial Friend Class frmMain
         fnr = FreeFile()
         FileOpen(fnr, "ScenarioWizard.ini", OpenMode.Input)
         Input(fnr, Sprache)
-        FileClose(fnr)
 L0:
+        FileClose(fnr)
 
         If Sprache = 0 Then
             frmSprachwahl.Show()
@@ -355,10 +355,11 @@ MyErrorHandler:
         Else
             StatAttraktoren_oS()
         End If
+        Exit Sub
 
-' The label is also reached on normal completion. On error the routine ends without a message,
-' unlike the load and save handlers.
+' On error the routine shows the error text and ends.
 MyErrorHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub mnuSchrift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSchrift.Click
@@ -1069,12 +1070,12 @@ MyErrorHandler:
 
         ' ZusNr is reused here as the number of sectors examined: DesZahl * (DesZahl - 1), plus
         ' DesZahl with Diag. For example, 5 descriptors give 20, or 25 with Diag. With one
-        ' descriptor and no Diag it is 0, and the percentage below is 0/0.
+        ' descriptor and no Diag it is 0, and the percentage below is then shown as zero.
         ZusNr = DesZahl * (DesZahl - 1)
         If Diag Then ZusNr = ZusNr + DesZahl
 
         TextZahl = TextZahl & Str(SecNullZehl) & X_PInfo_EmptySec_a _
-            & Str(ZusNr) & X_PInfo_EmptySec_b & Format(SecNullZehl / ZusNr, "Percent") _
+            & Str(ZusNr) & X_PInfo_EmptySec_b & Format(If(ZusNr > 0, SecNullZehl / ZusNr, 0), "Percent") _
             & X_PInfo_EmptySec_c & OutputText & OutputText
 
         SecNullZehl = 0
