@@ -294,6 +294,8 @@ Fehler:
         ' The rectangle has the full margin height, but the text was measured one font line
         ' shorter. This keeps the measured text from being clipped at the bottom.
         e.Graphics.DrawString(schrift, objarial10, Brushes.Black, objrectangle, objstrformat)
+        objarial10.Dispose()
+        objstrformat.Dispose()
 
         ' The text left over becomes the next page. On the last page DruckString is reset to the
         ' whole text so that a later print starts again from the beginning.
