@@ -4,10 +4,11 @@ Partial Module Auswertung
     '*                      Diagnosefenster erstellen                     *
     '**********************************************************************
 
-    Public Sub TabDiag(ByVal Q As Integer)
+    Public Sub TabDiag(ByVal Q As Integer, Optional ByVal Zustand As Integer = 0)
         ' Builds T_Diag as a nine-column grid. The central factor (slot 0) sits in the fifth row,
         ' with factor slots 1 to 10 around it. Odd slots sit above it and point down with arr_d
-        ' arrows; even slots sit below and point up with arr_u arrows.
+        ' arrows; even slots sit below and point up with arr_u arrows. Zustand, where given, names
+        ' the central factor's state in place of its selected one.
         Dim EU As String
         Dim Grad As Integer
         Dim Y As String
@@ -272,7 +273,7 @@ Partial Module Auswertung
         BookOfReasons_Link(Q, G_Diag(0))
         ' One empty cell, colspan=7 and one more empty cell make up the nine columns.
         Y = Y & "<td style='border:solid windowtext .5pt' bgcolor='#FFFFD0' colspan=7>" & Link1 & _
-                Left(DesName(G_Diag(0)), 99) & ":<br><i>" & Left(ZusName(G_Diag(0), Wahl(G_Diag(0))), 99) & "</i>"
+                Left(DesName(G_Diag(0)), 99) & ":<br><i>" & Left(ZusName(G_Diag(0), If(Zustand > 0, Zustand, Wahl(G_Diag(0)))), 99) & "</i>"
         If NumberFlag Then
             Y = Y & "<br>(" & X_Report(41) & EU & Trim(Str(B_Diag(0))) & ")"
         End If

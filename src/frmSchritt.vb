@@ -377,11 +377,11 @@ DefErr:
                 If Test = True Then Exit Sub
                 Z_Diag = 0    ''= 1 Wenn CIM(l,m,i,j)<> 0   l =Diskr Einfluss-N   m=Diskr Einfluss-S   
                 B_Dif_ges = 0 ''i = Abhängige Desirabilität   j = Zustand Abhängige Desirabilität
-                ' Collects every factor whose selected state has a nonzero CIM on Diag_G's
-                ' selected state. Entries 1 to Z_Diag hold the factor, the sign as 1 or -1, and
+                ' Collects every factor whose selected state has a nonzero CIM on the clicked
+                ' state Diag_K of Diag_G. Entries 1 to Z_Diag hold the factor, the sign as 1 or -1, and
                 ' the value.
                 For G = 1 To DesZahl
-                    B_Diff = CIM(G, Wahl(G), Diag_G, Wahl(Diag_G))
+                    B_Diff = CIM(G, Wahl(G), Diag_G, Diag_K)
                     If B_Diff <> 0 Then
                         Z_Diag = Z_Diag + 1 ''' sonst = 0
                         G_Diag(Z_Diag) = G
@@ -399,7 +399,7 @@ DefErr:
                 B_Diag(0) = B_Dif_ges
                 ' Nothing is shown when no factor contributes or when more than ten do.
                 If Z_Diag > 0 And Z_Diag < 11 Then
-                    Call TabDiag(0)
+                    Call TabDiag(0, Diag_K)
                     frmKomment.Show()
                     frmKomment.BringToFront()
 

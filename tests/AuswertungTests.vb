@@ -201,16 +201,16 @@ Public Class AuswertungTests
                        Assert.Equal({"4", "-3", "-1", "-1", "1", "2", "-2", "-1", "1", "0"},
                                     Regex.Matches(Html, "nowrap align='center'>([^<]*)</td>").Cast(Of Match)().Select(Function(m) Trim(m.Groups(1).Value)))
 
-                       ' Right-click on Energie's balance explains the impacts on its variant "stabil".
+                       ' Right-click on the balance of Energie's variant "steigend" explains the impacts on that variant.
                        Dim Erklaerung = HtmlFaenger.Einsetzen(MyProject.Forms.frmKomment.webKomment)
                        Gitter.CurrentCell = Gitter(5, 3)
                        Dim Zelle = Gitter.GetCellDisplayRectangle(5, 3, False)
                        Ui.Klicken(Gitter, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, Zelle.X + 3, Zelle.Y + 3, 0))
                        Assert.Equal("Energiepreise", MyProject.Forms.frmKomment.Text)
-                       Assert.Contains("Energiepreise:<br><i>stabile Preise</i><br>(Impact score +1)", Erklaerung.Html)
-                       Assert.Contains("Wirtschaftswachstum:<br><i>moderates Wachstum</i><br>(-1)", Erklaerung.Html)
-                       Assert.Contains("Umweltpolitik:<br><i>lockere Regulierung</i><br>(+1)", Erklaerung.Html)
-                       Assert.Contains("Technologischer Fortschritt:<br><i>schneller Fortschritt</i><br>(+1)", Erklaerung.Html)
+                       Assert.Contains("Energiepreise:<br><i>steigende Preise</i><br>(Impact score -1)", Erklaerung.Html)
+                       Assert.Contains("Wirtschaftswachstum:<br><i>moderates Wachstum</i><br>(+1)", Erklaerung.Html)
+                       Assert.Contains("Umweltpolitik:<br><i>lockere Regulierung</i><br>(-1)", Erklaerung.Html)
+                       Assert.Contains("Technologischer Fortschritt:<br><i>schneller Fortschritt</i><br>(-1)", Erklaerung.Html)
                    Finally
                        MyProject.Forms.frmKomment.Close()
                        MyProject.Forms.frmSchritt.Close()
