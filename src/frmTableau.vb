@@ -4,17 +4,17 @@ Public Class frmTableau
 
     Private Sub frmTableau_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         'Form Closed
+        frmSAusgabe.ControlBox = True
         If EnsZahl > 0 Then Exit Sub
 
         Dim I As Integer
 
         For I = 1 To SznZahl
             ' A title still equal to the generated header text is cleared.
-            If SznTitel(I) = X_TableauHeadrow & Str(SzenTab(I, 0)) Then SznTitel(I) = ""
+            If SznTitel(I) = X_TableauHeadrow & Str(I) Then SznTitel(I) = ""
         Next I
 
         Call Protokoll_Fenster()
-        frmSAusgabe.ControlBox = True
 
     End Sub
 

@@ -27,6 +27,13 @@ Public Class EnsembleTests
                    Assert.True(MyProject.Forms.frmOptEnsLoe.Visible)
                    Assert.Equal({" 1 2 1 1", " 3 2 2 3"}, Loesung("2"))
                    Assert.Equal({" 1 2 1 1", " 2 1 2 2", " 3 2 2 3"}, Loesung("1"))
+                   ' Closing the tableau gives the output window its close box back and keeps the ensemble's output.
+                   Dim Ausgabe = MyProject.Forms.frmSAusgabe
+                   Dim Text As String = Ausgabe.txtAusgabe.Text
+                   Ausgabe.cmdTableau.PerformClick()
+                   MyProject.Forms.frmTableau.Close()
+                   Assert.True(Ausgabe.ControlBox)
+                   Assert.Equal(Text, Ausgabe.txtAusgabe.Text)
                End Sub)
     End Sub
 
