@@ -25,9 +25,11 @@ Public Class frmTexte
     Private Sub frmTexte_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtTexte.Font = New Font("Arial", SGrad, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-        ' Putting a non-empty stored text into the box raises TextChanged, so CimMod is already
-        ' True right after opening.
+        ' Putting a non-empty stored text into the box raises TextChanged, so CimMod is restored
+        ' to its previous value right after filling the box.
+        Dim CimModVorher As Boolean = CimMod
         txtTexte.Text = Texte(DesZ, DesS)
+        CimMod = CimModVorher
         txtTexte.SelectionStart = 0
 
     End Sub
