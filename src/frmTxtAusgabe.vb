@@ -133,6 +133,8 @@ Friend Class frmTxtAusgabe
             ' beginning.
             DruckString = txtAusgabe.Text
         End If
+        FontF.Dispose()
+        DruckFormat.Dispose()
     End Sub
 
     ''' <summary>
