@@ -65,7 +65,7 @@ Friend Class frmZusbest
         ' Mono sizes the AllCells columns only later unless asked now.
         grdZus.AutoResizeColumns()
         B = grdZus.Columns(0).Width + grdZus.Columns(1).Width + 25
-        If B + 100 < 0.8 * frmMain.Width Then
+        If B < 0.8 * frmMain.Width Then
             grdZus.Width = B
         Else
             grdZus.Width = 0.8 * frmMain.Width
@@ -167,7 +167,7 @@ Friend Class frmZusbest
             ' grid takes both columns plus 25 where that fits, as in Load.
             .AutoResizeColumns()
             IntG = .Columns(0).Width + .Columns(1).Width + 25
-            If IntG > .Width And IntG + 100 < 0.8 * frmMain.Width Then
+            If IntG > .Width And IntG < 0.8 * frmMain.Width Then
                 .Width = IntG
                 Me.Width = IntG + 100
             End If
