@@ -1315,9 +1315,16 @@ Module Bearbeiten
                         z = 0
                         For i = 1 To ZusZahl(x)
                             y = y + 1
-                            ' Row sums are taken from the displayed cell text, with symbol text
-                            ' counted by its signs. The column indices follow the GenCI layout.
-                            z = z + ZellWert(frmEdit.grdEdit.Item(y, s).Value)
+                            ' Row sums are taken from the displayed cells, read as the editor
+                            ' saves them: in sign mode the sign count, negative when red. The
+                            ' column indices follow the GenCI layout.
+                            If NumberFlag Then
+                                z = z + Val(frmEdit.grdEdit.Item(y, s).Value)
+                            ElseIf frmEdit.grdEdit.Item(y, s).Style.ForeColor = Color.Red Then
+                                z = z - Len(frmEdit.grdEdit.Item(y, s).Value)
+                            Else
+                                z = z + Len(frmEdit.grdEdit.Item(y, s).Value)
+                            End If
                         Next i
 
                         ' Sektoren mit Zeilensumme ungleich Null markieren
@@ -1332,14 +1339,6 @@ Module Bearbeiten
             .Visible = True
         End With
     End Sub
-
-    'Zahlenwert einer Zelle, auch bei Darstellung mit Plus-/Minuszeichen
-    Private Function ZellWert(ByVal v As Object) As Integer
-        Dim t As String = Trim(Convert.ToString(v))
-        If t <> "" And t.Replace("+", "") = "" Then Return t.Length
-        If t <> "" And t.Replace("-", "") = "" Then Return -t.Length
-        Return CInt(Val(t))
-    End Function
 
 
     'Unterprogramm wird gerufen, wenn die Matrix transponiert werden soll
