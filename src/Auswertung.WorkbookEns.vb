@@ -276,7 +276,7 @@ Partial Module Auswertung
         frmMain.dlgFileSave.Filter = "htm-Files|*.htm"
         frmMain.dlgFileSave.FilterIndex = 1
         frmMain.dlgFileSave.Title = "Save Workbook"
-        frmMain.dlgFileSave.ShowDialog()
+        If frmMain.dlgFileSave.ShowDialog() <> DialogResult.OK Then Exit Sub
         f = FreeFile()
         ' Output mode replaces any existing file with the same name.
         FileOpen(f, frmMain.dlgFileSave.FileName, OpenMode.Output)

@@ -370,10 +370,16 @@ Public Class AuswertungTests
                        Dim Ensemble = Abschnitt(IO.File.ReadAllText(Datei), " 1- 2")
                        Assert.Equal({"3", "-3", "1", "-1", "-2", "2", "3", "-3", "1", "-1", "-2", "2"}, Ensemble.Take(12))
                        Assert.Matches("projekt_a\.scw.*Hohes Wachstum erhoeht.*projekt_b\.scw.*Wachstum treibt die Energiepreise", Ensemble(13))
+                       ' Cancelled, the save dialog leaves its proposed file unwritten.
+                       IO.File.WriteAllText("Workbook.htm", "alt")
+                       Ui.Speichern = ""
+                       Haupt.mnuBooksWorkbookRows.PerformClick()
+                       Assert.Equal("alt", IO.File.ReadAllText("Workbook.htm"))
                    Finally
                        Ui.Speichern = Nothing
                        EnsZahl = 0
                        IO.File.Delete(Datei)
+                       IO.File.Delete("Workbook.htm")
                    End Try
                End Sub)
     End Sub

@@ -84,7 +84,7 @@ Friend Module Ui
         Application.DoEvents()
     End Sub
 
-    ''' <summary>The path the next save dialog of frmMain is answered with; a test can't click it.</summary>
+    ''' <summary>The path the next save dialog of frmMain is answered with ("" cancels it); a test can't click it.</summary>
     Public Speichern As String
 
     Private Sub SpeichernUnter()
@@ -92,8 +92,9 @@ Friend Module Ui
         Dim Fenster = CType(Feld(GetType(CommonDialog), "form", Dialog), Form)
         If Fenster Is Nothing OrElse Not Fenster.Visible Then Return
         CType(Feld(GetType(FileDialog), "fileNameComboBox", Dialog), ComboBox).Text = Speichern
+        Dim Knopf As String = If(Speichern = "", "cancelButton", "openSaveButton")
         Speichern = Nothing
-        CType(Feld(GetType(FileDialog), "openSaveButton", Dialog), Button).PerformClick()
+        CType(Feld(GetType(FileDialog), Knopf, Dialog), Button).PerformClick()
     End Sub
 
     ''' <summary>A private field of Mono's file dialog.</summary>
