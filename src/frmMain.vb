@@ -346,7 +346,7 @@ MyErrorHandler:
             dlgFileSave.Filter = ""
             dlgFileSave.FilterIndex = 1
             dlgFileSave.Title = X_SaveSLM
-            dlgFileSave.ShowDialog()
+            If dlgFileSave.ShowDialog() <> DialogResult.OK Then Exit Sub
             ProtName = dlgFileSave.FileName
         End If
 

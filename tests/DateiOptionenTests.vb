@@ -240,19 +240,30 @@ Public Class DateiOptionenTests
         Ui.Run(Sub()
                    MatrixA()
                    MyProject.Forms.frmSAusgabe.Close()
+                   Dim Protokoll As String = IO.Path.Combine(CurDir(), "sw4_protokoll.txt")
                    Try
                        Haupt.mnuOptAus.PerformClick()
                        MyProject.Forms.frmOptAus.opt2.Checked = True
                        MyProject.Forms.frmOptAus.cmdOK.PerformClick()
                        Haupt.mnuSchrift.PerformClick()
                        MyProject.Forms.frmFont.optWT.Checked = True
+                       MyProject.Forms.frmFont.chkDatei.Checked = True
                        MyProject.Forms.frmFont.cmdOK.PerformClick()
+                       Ui.Speichern = Protokoll
                        Analyse()
+                       Assert.StartsWith("Consistent scenarios of CI matrix projekt_a.scw:", IO.File.ReadAllText(Protokoll))
                        ' Weak consistency adds three scenarios to the three strong ones; the sort puts the
                        ' highest total impact score first (the strong ones alone come as 10, 5, 9).
                        Assert.Equal({" 1 2 1 1", " 3 2 2 3", " 2 1 2 2", " 2 1 2 3", " 1 1 2 1", " 3 2 2 2"}, Liste())
                        Assert.Equal({10, 9, 5, 5, 3, 3}, W.Skip(1).Take(SznZahl))
+                       ' Cancelled, the dialog leaves the file it proposes unwritten.
+                       IO.File.WriteAllText(Protokoll, "alt")
+                       Ui.Speichern = ""
+                       Analyse()
+                       Assert.Equal("alt", IO.File.ReadAllText(Protokoll))
                    Finally
+                       ProtFlag = False
+                       IO.File.Delete(Protokoll)
                        KonFlag = False
                        Imax = 0
                        OptSort1 = True
