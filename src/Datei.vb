@@ -1215,6 +1215,7 @@ SpeicherFehler:
 ImportFehler:
         FileClose(FFnr3)
         MsgBox(Variable.Ladefehler, MsgBoxStyle.Exclamation)
+        Variable.CIMFlag = False
         Exit Sub
     End Sub
 

@@ -72,7 +72,12 @@ Public Class DateiOptionenTests
                        Import(Ui.Daten("projekt.csv"))
                        Assert.True(CIMFlag)
                        Assert.Equal(A, CIM.Cast(Of Integer))
+                       ' A file that ends early leaves no matrix taken for valid.
+                       IO.File.WriteAllLines("kurz.csv", IO.File.ReadAllLines(Ui.Daten("projekt.csv")).Take(6))
+                       Import(IO.Path.Combine(CurDir(), "kurz.csv"))
+                       Assert.False(CIMFlag)
                    Finally
+                       IO.File.Delete("kurz.csv")
                        CimMod = False
                    End Try
                End Sub)
