@@ -276,7 +276,7 @@ Partial Module Auswertung
                             ' introductory note. Explanations are printed only for influencing
                             ' descriptors.
                             spFlag = False
-                            For k = 1 To ZusZahl(j)
+                            For k = 1 To ZusZahl(i)
                                 If CIM(j, Wahl(j), i, k) <> 0 Then spFlag = True
                             Next k
 
@@ -525,7 +525,7 @@ Partial Module Auswertung
                     For j = 1 To DesZahl
 
                         spFlag = False
-                        For k = 1 To ZusZahl(j)
+                        For k = 1 To ZusZahl(Rang(ImpK))
                             If CIM(j, Wahl(j), Rang(ImpK), k) <> 0 Then spFlag = True
                         Next k
 

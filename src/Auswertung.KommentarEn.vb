@@ -222,7 +222,7 @@ Partial Module Auswertung
                                             "' the following considerations are relevant:<br><br>"
                         For i = 1 To DesZahl
                             nElemsExtern = False
-                            For j = 1 To ZusZahl(i)
+                            For j = 1 To ZusZahl(zaehler)
                                 ' An influence paragraph is listed only when the chosen assumption
                                 ' of i affects at least one assumption of this descriptor. A
                                 ' missing text is shown as " - n.a. - ".
@@ -430,7 +430,7 @@ Partial Module Auswertung
 
                     For i = 1 To DesZahl
                         nElemsExtern = False
-                        For j = 1 To ZusZahl(i)
+                        For j = 1 To ZusZahl(Gewinner(jung))
                             If CIM(i, Wahl(i), Gewinner(jung), j) <> 0 Then nElemsExtern = True
                         Next j
                         If Texte(i, zaehler) = "" Then

@@ -173,7 +173,7 @@ Partial Module Auswertung
                             ' c1 is set when the chosen option of factor i has a non-zero impact
                             ' on factor j. Only then is i's explanatory text listed.
                             c1 = False
-                            For sz = 1 To ZusZahl(i)
+                            For sz = 1 To ZusZahl(j)
                                 If CIM(i, Wahl(i), j, sz) <> 0 Then c1 = True
                             Next
                             If Texte(i, j) = "" Then
@@ -334,7 +334,7 @@ Partial Module Auswertung
                     Rep += X_Report(21) & DesName(ImpArr(s)) & X_Report(22) & "<br><br>"
                     For sz = 1 To DesZahl
                         c1 = False
-                        For sch = 1 To ZusZahl(sz)
+                        For sch = 1 To ZusZahl(ImpArr(s))
                             If CIM(sz, Wahl(sz), ImpArr(s), sch) <> 0 Then c1 = True
                         Next
                         If Texte(sz, j) = "" Then

@@ -168,7 +168,22 @@ Public Class AuswertungTests
                            Assert.DoesNotContain("</td><tr>", Bericht.Html)
                            MyProject.Forms.frmKomment.Close()
                        Next
+                       ' Energie (2 variants) acts on Technik's third variant only. Its comment is
+                       ' listed where Technik holds (+1) and where it turns weak (+9).
+                       Texte(2, 4) = "Energie wirkt auf langsamen Fortschritt"
+                       For Each Wert As Integer In {1, 9}
+                           CIM(2, 2, 4, 3) = Wert
+                           For s As Integer = 0 To 2
+                               Sprachen(s)()
+                               Dim Bericht = HtmlFaenger.Einsetzen(MyProject.Forms.frmKomment.webKomment)
+                               Ausgabe.cmdKom.PerformClick()
+                               Assert.Contains("': </i>" & Texte(2, 4), Bericht.Html)
+                               MyProject.Forms.frmKomment.Close()
+                           Next
+                       Next
                    Finally
+                       CIM(2, 2, 4, 3) = 0
+                       Texte(2, 4) = ""
                        ' cmdKom leaves WahlFlag set, so the next Impact balances would open on this scenario.
                        WahlFlag = False
                        Sprache_Englisch()
