@@ -498,7 +498,7 @@ Public Class frmPresenter
         If mSize < 1 Then mSize = 1
         If mSize > 7 Then mSize = 7          ' Max. HTML Font Size
         ST = Str(mSize)
-        If (200 > NCol) < (WT + 200) Then   'if not In Level
+        If 200 < NCol And NCol < (WT + 200) Then   'if not In Level
             ' Inverse of the row layout. With f = 18 and MY = 100: Int(1 + 40/36) = 2, so row 2.
             NRow = Int(1 + (MY - 60) / (2 * f))
             If 1 <= NRow And NRow <= DesZahl Then       'if in red Box
@@ -859,7 +859,7 @@ Public Class frmPresenter
             C = 0
             For i = 1 To DesZahl        'determination of clicked control label
                 With lblControl(i)
-                    If MX > .Left And MX < .Left + .Width And MausY > .Top And MausY < .Top + Me.Height Then C = i
+                    If MX > .Left And MX < .Left + .Width And MausY > .Top And MausY < .Top + .Height Then C = i
                 End With
             Next
             If C = 0 Then Exit Sub
@@ -1219,7 +1219,7 @@ Public Class frmPresenter
         cmdIndex = 2
     End Sub
 
-    Private Sub lblBalance_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub lblBalance_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If cmdIndex = 2 Then
             ' Only in descriptor mode. Toggles the description of the expanded descriptor.
             If lblBalance.Text = "?" Then

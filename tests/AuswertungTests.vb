@@ -419,6 +419,29 @@ Public Class AuswertungTests
                        Assert.Equal({"3", "-3", "1", "-1", "-2", "2"}, Regex.Matches(Datenbank.Html, "\.5pt' align='center'><font size='[^']*'>([^<]*)<") _
                                     .Cast(Of Match)().Select(Function(m) Trim(m.Groups(1).Value)))
                        Assert.EndsWith(Texte(1, 2) & "</font>", Datenbank.Html)
+                       ' A click on a name shows its description, one on a cell without a node (1, 1) nothing.
+                       Ui.Zeigen(P.PointToScreen(New Point(220, 60 + 7 * F)))
+                       Ui.Klicken(P, "OnClick", EventArgs.Empty)
+                       Assert.Contains("<b>Technologischer Fortschritt:</b><br>" & Texte(4, 0), Datenbank.Html)
+                       Ui.Zeigen(P.PointToScreen(New Point(210 + WT + S \ 2 + F, 60 + F)))
+                       Ui.Klicken(P, "OnClick", EventArgs.Empty)
+                       Assert.False(CType(Feld("webDisplay"), WebBrowser).Visible)
+
+                       ' Descriptors: clicks on the form below the "+" labels expand nothing and show no
+                       ' description; Technik's "+" and then its balance label show Technik's.
+                       P.cmdDescriptors.PerformClick()
+                       Dim Unten As Label = P.lblControl(DesZahl)
+                       Ui.Zeigen(P.PointToScreen(New Point(Unten.Left + Unten.Width \ 2, Unten.Bottom + 3 * Unten.Height)))
+                       Ui.Klicken(P, "OnClick", EventArgs.Empty)
+                       Assert.Equal({"+", "+", "+", "+"}, Enumerable.Range(1, DesZahl).Select(Function(i) P.lblControl(i).Text))
+                       Ui.Klicken(P, "OnClick", EventArgs.Empty)
+                       Assert.False(P.txtExplan.Visible)
+                       For Each Ziel As Label In {Unten, P.lblBalance}
+                           Ui.Zeigen(Ziel.PointToScreen(New Point(Ziel.Width \ 2, Ziel.Height \ 2)))
+                           Ui.Klicken(Ziel, "OnClick", EventArgs.Empty)
+                       Next
+                       Assert.True(P.txtExplan.Visible)
+                       Assert.Equal(Texte(4, 0), P.txtExplan.Text)
 
                        P.cmdTableau.PerformClick()
                        Assert.Equal(TableauZellen, Zellen(Tableau.Html))
