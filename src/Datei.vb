@@ -1524,34 +1524,36 @@ LadeFehler:
         k = 54 - 4 * ey * Int(-3 * ex / 4)
 
         FFNr5 = FreeFile()
-        FileOpen(FFNr5, "Grafics.bmp", OpenMode.Output)
-        Print(FFNr5, "BM")
+        ' Binary mode writes over an older file without shortening it, so that file goes first.
+        IO.File.Delete("Grafics.bmp")
+        FileOpen(FFNr5, "Grafics.bmp", OpenMode.Binary)
+        FilePut(FFNr5, "BM")
 
-        Print(FFNr5, k)
+        FilePut(FFNr5, k)
         k = 0
-        Print(FFNr5, k)
+        FilePut(FFNr5, k)
         k = 54
-        Print(FFNr5, k)
+        FilePut(FFNr5, k)
         k = 40
-        Print(FFNr5, k)
+        FilePut(FFNr5, k)
 
-        Print(FFNr5, ex)
+        FilePut(FFNr5, ex)
         ' In a BMP header a negative height means rows run from top to bottom, matching the loop
         ' from i = 0.
-        Print(FFNr5, -ey)
+        FilePut(FFNr5, -ey)
 
         Dim n5 As Int16 = 1
-        Print(FFNr5, n5) 'Bit/Pixeldarstellung
+        FilePut(FFNr5, n5) 'Bit/Pixeldarstellung
         Dim n6 As Int16 = 24
-        Print(FFNr5, n6) '24 bit/ 16 bit/ 8 bit- Grafic
+        FilePut(FFNr5, n6) '24 bit/ 16 bit/ 8 bit- Grafic
 
         k = 0
-        Print(FFNr5, k) 'Komprimierung
-        Print(FFNr5, k) 'Datenvolumen
-        Print(FFNr5, k) 'Pixel /m horizont
-        Print(FFNr5, k) 'Pixle/ m vertikal
-        Print(FFNr5, k) 'Farbe, die als erstes dargestellt wird
-        Print(FFNr5, k) 'Farben wichtig begin
+        FilePut(FFNr5, k) 'Komprimierung
+        FilePut(FFNr5, k) 'Datenvolumen
+        FilePut(FFNr5, k) 'Pixel /m horizont
+        FilePut(FFNr5, k) 'Pixle/ m vertikal
+        FilePut(FFNr5, k) 'Farbe, die als erstes dargestellt wird
+        FilePut(FFNr5, k) 'Farben wichtig begin
 
         'Anzahl Terminatorzeichen
         k = -4 * Int(-3 * ex / 4) - 3 * ex
@@ -1561,15 +1563,15 @@ LadeFehler:
 
         For i = 0 To ey - 1
 
-            For j = 1 To ex
+            For j = 0 To ex - 1
                 bgrFarbe = Variable.frm.GetPixel(j, i)
-                Print(FFNr5, bgrFarbe.B)
-                Print(FFNr5, bgrFarbe.G)
-                Print(FFNr5, bgrFarbe.R)
+                FilePut(FFNr5, bgrFarbe.B)
+                FilePut(FFNr5, bgrFarbe.G)
+                FilePut(FFNr5, bgrFarbe.R)
             Next j
             If k > 0 Then
                 For j = 1 To k
-                    Print(FFNr5, Col)
+                    FilePut(FFNr5, Col)
 
                 Next j
             End If
